@@ -423,15 +423,15 @@ Friend Class CHR_SpAll
 
                     '******************************************************************
 
-                    Dim DP(UBound(ISpAll.LV(NChr).L)) As DataVisualization.Charting.StripLine
+                    Dim DP(UBound(ISpAll.LV(NChr).a)) As DataVisualization.Charting.StripLine
                     ' After loading, index 0 (start 0) and index 1 (chromosome end) always exist.
                     ' Red limit lines are drawn only when more entries exist, from index 1 onward.
-                    If UBound(ISpAll.LV(NChr).L) > 1 Then
-                        For L = 1 To UBound(ISpAll.LV(NChr).L)
+                    If UBound(ISpAll.LV(NChr).a) > 1 Then
+                        For L = 1 To UBound(ISpAll.LV(NChr).a)
                             DP(L) = New DataVisualization.Charting.StripLine()
                             With DP(L)
                                 .Interval = 0
-                                .IntervalOffset = ISpAll.LV(NChr).L(L).Pos
+                                .IntervalOffset = ISpAll.LV(NChr).a(L).Pos
                                 .StripWidth = 0.002
                                 .BorderWidth = 0
                                 .BackColor = Color.Red
@@ -830,19 +830,19 @@ Friend Class CHR_SpAll
             Next
             If k = NbChr + 1 Then Retour = 98 : GoTo L1
 
-            ReDim Preserve ISpAll.LV(k).L(0)
+            ReDim Preserve ISpAll.LV(k).a(0)
             ISpAll.LV(k).Chr_Name = SS(0)
             ISpAll.LV(k).Chr_Num = k
             ' Limits are read from column 3 until a 0 or the end of the line, so a limit at 0 ends
             ' the list.
             For i = 3 To UBound(SS)
                 If SS(i) = 0 Then Exit For
-                ReDim Preserve ISpAll.LV(k).L(i - 2)
-                ISpAll.LV(k).L(i - 2).Pos = SS(i)
+                ReDim Preserve ISpAll.LV(k).a(i - 2)
+                ISpAll.LV(k).a(i - 2).Pos = SS(i)
             Next
             ' The chromosome end comes from the loaded data, not from column 1 of the file.
-            ReDim Preserve ISpAll.LV(k).L(i - 2)
-            ISpAll.LV(k).L(i - 2).Pos = Chr_Lim(k)
+            ReDim Preserve ISpAll.LV(k).a(i - 2)
+            ISpAll.LV(k).a(i - 2).Pos = Chr_Lim(k)
         Next
         ' Refreshes the options window and redraws with the new limits.
         Chroms_SelectedIndexChanged(Me, New EventArgs)
@@ -898,18 +898,18 @@ L1:
         Dim S As String = "#TELLAVEL-Div-LimitsFile"
         Dim M As Integer = 0
         For i = 1 To NbChr
-            If UBound(ISpAll.LV(i).L) > M Then M = UBound(ISpAll.LV(i).L)
+            If UBound(ISpAll.LV(i).a) > M Then M = UBound(ISpAll.LV(i).a)
         Next
         ' The second line holds the chromosome count and the largest last index of any limit list.
         S &= vbCrLf & NbChr & vbTab & M & vbCrLf
         For i = 1 To NbChr
-            M = UBound(ISpAll.LV(i).L)
+            M = UBound(ISpAll.LV(i).a)
             S &= Ch(OChr(i)).N
             ' The last entry (chromosome end) is written first, then entries 0..M-1, matching what
             ' Limits_Read expects.
-            S &= vbTab & ISpAll.LV(i).L(M).Pos
-            For j = 0 To UBound(ISpAll.LV(i).L) - 1
-                S &= vbTab & ISpAll.LV(i).L(j).Pos
+            S &= vbTab & ISpAll.LV(i).a(M).Pos
+            For j = 0 To UBound(ISpAll.LV(i).a) - 1
+                S &= vbTab & ISpAll.LV(i).a(j).Pos
             Next
             S &= vbCrLf
         Next
@@ -1000,8 +1000,8 @@ L1:
                     ReDim Preserve CAl(UNbAl)
                     UNameAl(UNbAl) = Mid(SA1(i), 8)
 
-                    UNameAl(UNbAl) = Microsoft.VisualBasic.Left(UNameAl(UNbAl), InStr(UNameAl(UNbAl), "(-", CompareMethod.Text) - 1)
-                    S2 = Mid(SA1(i), InStr(SA1(i), "(-", CompareMethod.Text) + 2)
+                    UNameAl(UNbAl) = Microsoft.VisualBasic.Left(UNameAl(UNbAl), InStr(UNameAl(UNbAl), "(-", Microsoft.VisualBasic.CompareMethod.Text) - 1)
+                    S2 = Mid(SA1(i), InStr(SA1(i), "(-", Microsoft.VisualBasic.CompareMethod.Text) + 2)
                     CAl(UNbAl) = Mid(S2, 1, Len(S2) - 2)
                 Next
 
@@ -1303,18 +1303,18 @@ L1:
 
             If FConcat Then
 
-                ' Each LV(i).L starts with the chromosome start (0) and its end, both divided by
+                ' Each LV(i).a starts with the chromosome start (0) and its end, both divided by
                 ' Fc. User limits go between them.
                 For i = 1 To NbChr
                     M = UBound(Ch(i).W)
                     Chr_Lim(i) = Ch(i).W(M - 0).PD / Fc
-                    ReDim ISpAll.LV(i).L(1)
+                    ReDim ISpAll.LV(i).a(1)
 
-                    ISpAll.LV(i).L(1).Pos = Ch(i).W(M - 0).PF / Fc
+                    ISpAll.LV(i).a(1).Pos = Ch(i).W(M - 0).PD / Fc
                     ISpAll.LV(i).Chr_Name = Ch(i).N
                     ISpAll.LV(i).Chr_Num = i
 
-                    ISpAll.LV(i).L(0).Pos = 0
+                    ISpAll.LV(i).a(0).Pos = 0
 
                     For k = 1 To UNb
                         For j = 1 To M
@@ -1326,13 +1326,13 @@ L1:
                 For i = 1 To NbChr
                     M = UBound(RCh(i).W)
                     Chr_Lim(i) = RCh(i).W(M - 0).PF / Fc
-                    ReDim ISpAll.LV(i).L(1)
+                    ReDim ISpAll.LV(i).a(1)
 
-                    ISpAll.LV(i).L(1).Pos = RCh(i).W(M - 0).PF / Fc
+                    ISpAll.LV(i).a(1).Pos = RCh(i).W(M - 0).PF / Fc
                     ISpAll.LV(i).Chr_Name = RCh(i).N
                     ISpAll.LV(i).Chr_Num = i
 
-                    ISpAll.LV(i).L(0).Pos = 0
+                    ISpAll.LV(i).a(0).Pos = 0
 
                     For k = 1 To UNb
                         For j = 1 To M
@@ -1478,7 +1478,7 @@ L1:
 
         Fich_Opt.Filters = "Identifiers (.don)|*.don"
         Fich_Opt.InitDir = Repert2
-        Fich_Opt.FileName = Microsoft.VisualBasic.Left(NomFich, InStr(NomFich, ".", CompareMethod.Text)) & "don"
+        Fich_Opt.FileName = Microsoft.VisualBasic.Left(NomFich, InStr(NomFich, ".", Microsoft.VisualBasic.CompareMethod.Text)) & "don"
         Fich_Opt.RequireExt = "don"
         Fich_Opt.DialogTitle = "Choose identifiers file to use"
         Fich_Opt.CancelError = True
@@ -1695,7 +1695,7 @@ L1:
 
         ' The output folder is named after the input file without ".SpAl", plus "-SpAll". Existing
         ' images with the same name are replaced.
-        N = Repert1 & Microsoft.VisualBasic.Left(Fich1, InStr(Fich1, ".SpAl", CompareMethod.Text) - 1) & "-SpAll"
+        N = Repert1 & Microsoft.VisualBasic.Left(Fich1, InStr(Fich1, ".SpAl", Microsoft.VisualBasic.CompareMethod.Text) - 1) & "-SpAll"
         System.IO.Directory.CreateDirectory(N)
         N &= "\"
 

@@ -199,7 +199,7 @@ Handles Annuler.Click
         ' The default name is NomFich up to and including its first ".", followed by "don", so
         ' "run.vcf" becomes "run.don". If there is no dot, InStr returns 0 and the name is just
         ' "don".
-        Fich_Opt.FileName = Left(NomFich, InStr(NomFich, ".", CompareMethod.Text)) & "don"
+        Fich_Opt.FileName = Strings.Left(NomFich, InStr(NomFich, ".", CompareMethod.Text)) & "don"
         Fich_Opt.RequireExt = "don"
         Fich_Opt.DialogTitle = "Choose identifiers file to use"
         Fich_Opt.CancelError = True

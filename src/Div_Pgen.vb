@@ -484,14 +484,14 @@ L1:
         Exit Sub
     End Sub
     ''' <summary>
-    ''' Chemin keeps the trailing backslash and is also stored in NomRep. Ext starts after the first
+    ''' Chemin keeps the trailing separator ("\" or "/") and is also stored in NomRep. Ext starts after the first
     ''' dot of the name, so "a.b.txt" gives "B.TXT".
     ''' </summary>
     Sub NOMFICHIER(ByVal Fichier As String, ByRef Chemin As String, ByRef Nom As String, ByRef Ext As String)
         Dim i1, i2 As Short
         Do
             i2 = i1
-            i1 = CShort(InStr(i1 + 1, Fichier, "\"))
+            i1 = CShort(InStr(i1 + 1, Replace(Fichier, "/", "\"), "\"))
             If i1 <= 0 Then Exit Do
         Loop
         Chemin = Mid(Fichier, 1, i2)

@@ -494,7 +494,7 @@ L0:
         Fich_Opt.InitDir = Repert2
         ' The suggested identifier file is the text up to and including the first "." followed by
         ' "don", so "run.txt" gives "run.don".
-        Fich_Opt.FileName = Strings.Left(NomFich, InStr(NomFich, ".", CompareMethod.Text)) & "don"
+        Fich_Opt.FileName = Strings.Left(NomFich, InStr(NomFich, ".", Microsoft.VisualBasic.CompareMethod.Text)) & "don"
         Fich_Opt.RequireExt = "don"
         Fich_Opt.DialogTitle = "Choose identifiers file to use"
 
@@ -657,7 +657,7 @@ L0:
         Dim C_Pg As Integer, C_Ac As Integer
         ' The output folder is the data file name without ".txt" plus "-Abs" or "-Percent", so the
         ' two modes write to separate folders.
-        If V_Abs.Checked = True Then RepertS = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", CompareMethod.Text) - 1) & "-Abs" Else RepertS = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", CompareMethod.Text) - 1) & "-Percent"
+        If V_Abs.Checked = True Then RepertS = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", Microsoft.VisualBasic.CompareMethod.Text) - 1) & "-Abs" Else RepertS = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", Microsoft.VisualBasic.CompareMethod.Text) - 1) & "-Percent"
         System.IO.Directory.CreateDirectory(RepertS)
         RepertS &= "\Distr_Depth_"
 

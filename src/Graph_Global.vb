@@ -2023,7 +2023,7 @@ LEnd:
         Fich_Opt.InitDir = Repert2     ' Set The initial directory to the last used
         ' The default name is NomFich up to and including its first dot, plus "don": run1.txt
         ' becomes run1.don. Without a dot InStr gives 0 and the name is just "don".
-        Fich_Opt.FileName = Strings.Left(NomFich, InStr(NomFich, ".", CompareMethod.Text)) & "don" ' Set The default file name
+        Fich_Opt.FileName = Strings.Left(NomFich, InStr(NomFich, ".", Microsoft.VisualBasic.CompareMethod.Text)) & "don" ' Set The default file name
         Fich_Opt.RequireExt = "don"              ' Force extension
         Fich_Opt.DialogTitle = "Choose identifiers file to use"      ' Set The dialog title
         Fich_Opt.CancelError = True            ' Program will generate an error if action is canceled on dialog box
@@ -2313,7 +2313,7 @@ LEnd:
         ' The export folder is named after the data file without ".txt". Fich1 must contain
         ' ".txt": InStr returning 0 would give Strings.Left a negative length, which raises an
         ' error.
-        DirName = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", CompareMethod.Text) - 1)
+        DirName = Repert1 & Strings.Left(Fich1, InStr(Fich1, ".txt", Microsoft.VisualBasic.CompareMethod.Text) - 1)
         System.IO.Directory.CreateDirectory(DirName)
         DirName &= "\"
         ' Creation of all images for each page or each Accession (Unit)

@@ -1,0 +1,4 @@
+Friend Class SNP_TXT
+    Public Sub Retour_Select_Ind()
+    End Sub
+End Class

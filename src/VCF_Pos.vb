@@ -1,0 +1,4 @@
+Friend Class VCF_Pos
+    Public Sub Retour_Select_Ind()
+    End Sub
+End Class
