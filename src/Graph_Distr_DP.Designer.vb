@@ -1,6 +1,7 @@
 Option Explicit On
 
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Graph_Distr_DP
     Inherits System.Windows.Forms.Form
 
