@@ -265,7 +265,7 @@ Friend Class Acc_Compare
             If UBound(TB_new) = 0 Then
                 If TB_new(0) = "GT" Then GT = 0
             Else
-                For I = 0 To UBound(TB_new) - 1
+                For I = 0 To UBound(TB_new)
                     If TB_new(I) = "GT" Then
                         GT = CShort(I)
                         Exit For
@@ -361,7 +361,7 @@ Friend Class Acc_Compare
                         ' sauf un, identique (présent les deux avec une fréquence
                         '  autre que 0 ou 255 (FF, FD et CC) et même génotype)
                         Ident = 0
-                        For J = 1 To NbGt_MX
+                        For J = 0 To NbGt_MX
                             If Pres(J) > 0 And Mis(J) > 0 Then Ident += 1
                         Next J
 

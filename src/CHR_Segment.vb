@@ -422,6 +422,7 @@ Partial Friend Class CHR_Segment
                 .BackColor = Color.LightGray
 
             End With
+            .ChartAreas.Item(Ch(NChr).N).AxisY.StripLines.Add(strip)
 
             Dim strip2 As New DataVisualization.Charting.StripLine
 
@@ -1121,7 +1122,7 @@ Partial Friend Class CHR_Segment
 
         Record_Lim = LineInput(IFree)
 
-        If Strings.Left(Record_Lim, 20) = "#TELLAVEL-Div-LimitsFile" Then
+        If Strings.Left(Record_Lim, 24) = "#TELLAVEL-Div-LimitsFile" Then
 
 
             Record_Lim = LineInput(IFree)
@@ -1297,7 +1298,7 @@ L1:
 
         Record_Col = LineInput(IFree)
 
-        If Strings.Left(Record_Col, 35) = "#TELLAVEL-Div-ChromosomeSegmentationFile" Then
+        If Strings.Left(Record_Col, 40) = "#TELLAVEL-Div-ChromosomeSegmentationFile" Then
 
 
             ' The accession and source-file lines after the marker are informational and skipped.

@@ -160,7 +160,7 @@ Friend Class CHR_Segment_Visu
         Dch = LineInput(F_Unit) 'Identifiant
         ' Only the first 35 characters are compared, and Option Compare Text makes it
         ' case-insensitive.
-        If Strings.Left(Dch, 35) = "#TELLAVEL-Div-ChromosomeSegmentationFile" Then
+        If Strings.Left(Dch, 40) = "#TELLAVEL-Div-ChromosomeSegmentationFile" Then
             HISeg = New Chr_Seg
             Dch = LineInput(F_Unit) : HISeg.Name = Trim(Dch)
             'TTfile

@@ -815,7 +815,7 @@ Friend Class CHR_SpAll
         S = LineInput(lK)
         ' Left of 20 characters is compared with a 19-character header, so the line must be
         ' exactly the header (case is ignored under Option Compare Text).
-        If Microsoft.VisualBasic.Left(S, 20) <> "#TELLAVEL-Div-LimitsFile" Then GoTo L1
+        If Microsoft.VisualBasic.Left(S, 24) <> "#TELLAVEL-Div-LimitsFile" Then GoTo L1
         S = LineInput(lK)
 
         Dim SS() As String
@@ -904,7 +904,7 @@ L1:
         S &= vbCrLf & NbChr & vbTab & M & vbCrLf
         For i = 1 To NbChr
             M = UBound(ISpAll.LV(i).a)
-            S &= Ch(OChr(i)).N
+            S &= ISpAll.LV(i).Chr_Name
             ' The last entry (chromosome end) is written first, then entries 0..M-1, matching what
             ' Limits_Read expects.
             S &= vbTab & ISpAll.LV(i).a(M).Pos

@@ -313,7 +313,7 @@ Partial Class Choix_Individus
         If Init = True Then Exit Sub
         Appelant = T_Appelant
         If Appelant = "Filter_VCF_to_SNPVCF" Then
-            Convert_TSV_to_VCF.Enabled = False
+            Filter_VCF_to_SNPVCF.Enabled = False
             T_I = T_I_Sin
         ElseIf Appelant = "VCF_Stats" Then
             VCF_Stats.Enabled = False
@@ -396,7 +396,7 @@ Partial Class Choix_Individus
 
         Appelant = T_Appelant
         If Appelant = "Filter_VCF_to_SNPVCF" Then
-            Convert_TSV_to_VCF.Enabled = False
+            Filter_VCF_to_SNPVCF.Enabled = False
             T_I = T_I_Sin
         ElseIf Appelant = "VCF_Stats" Then
             VCF_Stats.Enabled = False

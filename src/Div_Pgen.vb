@@ -533,6 +533,8 @@ L1:
             Else
                 T1(A) = A : T1(A + 1) = A + 1
             End If
+        Else
+            T1(A) = A
         End If
         ' The merge reads from a snapshot of T1 because it overwrites T1(D..F) while the sorted
         ' halves are still being read.
@@ -588,6 +590,8 @@ L1:
             Else
                 T1(A) = A : T1(A + 1) = A + 1
             End If
+        Else
+            T1(A) = A
         End If
         ReDim T3(UBound(T1))
         For i1 = 1 To UBound(T1)

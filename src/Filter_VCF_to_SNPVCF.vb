@@ -311,8 +311,8 @@ Friend Class Filter_VCF_to_SNPVCF
         ' all samples selected nothing is written, but the message still appears.
         If FichVCFname.Text <> "No selected file..." And NInd_Sel <> UNb Then
             FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
-            ' The name comes from Fich3 with an "ACC-" prefix, and the folder is Repert2.
-            FileOpen(2, Repert2 & "\ACC-" & Fich3, OpenMode.Output)
+            ' The name comes from Fich3 with an "ACC-" prefix, and the folder is Repert3.
+            FileOpen(2, Repert3 & "\ACC-" & Fich3, OpenMode.Output)
             Sauts1 = 0
             Sauts2 = 0
             ' réécriture du fichier en ayant éliminer les erreurs et certains accesions
@@ -505,7 +505,7 @@ AccessionSuivante_1:
                                 ColAD = 0
                             End If
                         Else
-                            For i = 0 To (UBound(ColG) - 1)
+                            For i = 0 To (UBound(ColG))
                                 If ColG(i) = "AD" Then
                                     ColAD = i
                                     Exit For
@@ -1013,7 +1013,8 @@ AccessionSuivante:
                         ' Définition de la ligne
                         Lig = Join(Col, vbTab)
                     End If
-                    ' On récupère les champs de la ligne
+                    ' On récupère les champs de la ligne, renamed chromosome included
+                    Lig = Join(Col, vbTab)
                     Col = Split(Lig & "", vbTab)
                     ' test du nombre d'accessions conservées
                     If NbIndDepartC < SautsDepart Then Suite = False
@@ -1054,6 +1055,8 @@ AccessionSuivante:
                                     For k = 1 To NInd_Sel
                                         FilAllel = Split(Col(k + 8), ":")
                                         FilA = Split(FilAllel(ColAD), ",")
+                                        ' A sample whose AD is "." is already missing.
+                                        If FilA(0) = "." Then Continue For
                                         ' A selected sample with reads on the star allele has its
                                         ' whole AD set to "." and so counts as missing data.
                                         ' Otherwise only the zero star count is removed. This

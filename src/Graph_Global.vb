@@ -1504,9 +1504,9 @@ Partial Friend Class Graph_Global
                                             .SQ = 0
                                             ReDim .DQ(20)
                                             For SumAcc = 0 To 20
-                                                ' Quality rows carry 21 bins starting at column 4.
+                                                ' Quality rows carry 21 bins starting at column 5.
                                                 ' SQ is summed here and is the percent denominator.
-                                                .DQ(SumAcc) = CLng(Li(SumAcc + 4))
+                                                .DQ(SumAcc) = CLng(Li(SumAcc + 5))
                                                 .SQ = .SQ + .DQ(SumAcc)
                                             Next SumAcc
                                         End With
@@ -1768,9 +1768,9 @@ Partial Friend Class Graph_Global
                                                                     .SQ = 0
                                                                     ReDim .DQ(20)
                                                                     For SumAcc = 0 To 20
-                                                                        ' 21 quality bins from columns 4 to 24; SQ is their
+                                                                        ' 21 quality bins from columns 5 to 25; SQ is their
                                                                         ' sum.
-                                                                        .DQ(SumAcc) = CLng(Li(SumAcc + 4))
+                                                                        .DQ(SumAcc) = CLng(Li(SumAcc + 5))
                                                                         .SQ += .DQ(SumAcc)
                                                                     Next SumAcc
                                                                 End With
@@ -2337,7 +2337,7 @@ LEnd:
                     ' The loop variable is the field Pg, which DrawG reads, so each DrawG below
                     ' draws that page. CInt rounds to the nearest integer, halves to even: 27 / 10
                     ' gives 3 pages, 24 / 10 gives 2.
-                    For Pg = 1 To CInt(UNb / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(UNb / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > UNb Then
                             G_2 = UNb
@@ -2387,7 +2387,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(UNb / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(UNb / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > UNb Then
                             G_2 = UNb
@@ -2433,7 +2433,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(UNb / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(UNb / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > UNb Then
                             G_2 = UNb
@@ -2478,7 +2478,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(UNb / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(UNb / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > UNb Then
                             G_2 = UNb
@@ -2527,7 +2527,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr
@@ -2574,7 +2574,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr
@@ -2620,7 +2620,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr
@@ -2665,7 +2665,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr
@@ -2710,7 +2710,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr
@@ -2756,7 +2756,7 @@ LEnd:
                     Sv_Pg_Acc = Act_Acc
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
-                    For Pg = 1 To CInt(NbChr / G_Pg)
+                    For Pg = 1 To CInt(Math.Ceiling(NbChr / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > NbChr Then
                             G_2 = NbChr

@@ -670,7 +670,7 @@ L1:
                 If UBound(TA) = 0 Then
                     If TA(0) = "AD" Then AD_N = 0
                 Else
-                    For i = 0 To UBound(TA) - 1
+                    For i = 0 To UBound(TA)
                         If TA(CInt(i)) = "AD" Then
                             AD_N = CInt(i)
                             Exit For
@@ -680,7 +680,7 @@ L1:
                 If UBound(TA) = 0 Then
                     If TA(0) = "GT" Then AGt = 0
                 Else
-                    For i = 0 To UBound(TA) - 1
+                    For i = 0 To UBound(TA)
                         If TA(CInt(i)) = "GT" Then
                             AGt = CInt(i)
                             Exit For
@@ -690,7 +690,7 @@ L1:
                 If AD_N = -1 Then
                     SNP_W += 1 : PlCPos = False
                 End If
-                For i = 0 To UBound(TA) - 1
+                For i = 0 To UBound(TA)
                     If TA(CInt(i)) = "GQ" Then
                         FV = CInt(i)
                         Ty_W_Index = True
@@ -714,25 +714,25 @@ L1:
                     ' found and its box is ticked. QD and MQ reject values below the limit; FS and
                     ' SOR reject values above it.
                     TA_F = Split(T_Items(7), ";")
-                    For i = 0 To UBound(TA_F) - 1
+                    For i = 0 To UBound(TA_F)
                         If Strings.Left(TA_F(CInt(i)), 2) = "QD" Then
                             QD_Is = CShort(i) : Q_QD = True
                             Exit For
                         End If
                     Next i
-                    For i = 0 To UBound(TA_F) - 1
+                    For i = 0 To UBound(TA_F)
                         If Strings.Left(TA_F(CInt(i)), 2) = "FS" Then
                             FS_Is = CShort(i) : Q_FS = True
                             Exit For
                         End If
                     Next i
-                    For i = 0 To UBound(TA_F) - 1
+                    For i = 0 To UBound(TA_F)
                         If Strings.Left(TA_F(CInt(i)), 3) = "SOR" Then
                             SOR_Is = CShort(i) : Q_SOR = True
                             Exit For
                         End If
                     Next i
-                    For i = 0 To UBound(TA_F) - 1
+                    For i = 0 To UBound(TA_F)
                         If Strings.Left(TA_F(CInt(i)), 2) = "MQ" Then
                             MQ_Is = CShort(i) : Q_MQ = True
                             Exit For

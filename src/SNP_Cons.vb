@@ -441,7 +441,7 @@ FinRd:
                 Else
                     ' GT_Id is the 0-based position of GT among the colon-separated FORMAT keys.
                     ' Each sample field is split the same way and read at that position.
-                    For UV = 0 To UBound(Ord_GT) - 1
+                    For UV = 0 To UBound(Ord_GT)
                         If Ord_GT(UV) = "GT" Then GT_Id = UV : Exit For
                     Next
                 End If
@@ -715,6 +715,7 @@ FinRd:
         SelectionI.Dispose()
         SelectionI = Nothing
         SelectionI = New Choix_Individus_Cs
+        AddHandler SelectionI.Cs_Name.KeyPress, AddressOf CS_Name_KeyPress
 
         SelectionI.MdiParent = TELLAVEL_Main
 

@@ -396,7 +396,7 @@ L1:
                             ACh = 0
                         End If
                     Else
-                        For Acc = 0 To UBound(VS1) - 1
+                        For Acc = 0 To UBound(VS1)
                             If VS1(Acc) = "GT" Then
                                 ACh = Acc
                                 Exit For
@@ -563,7 +563,7 @@ L1:
         End While
 Cibl:
         FileClose(FA)
-        If GD_CHR.Checked AndAlso Chr_Mars <> 0 Then
+        If GD_CHR.Checked AndAlso Chr_Mars >= 0 Then
             ReDim DComp1.DD1(0 To Nb4)
             For Ni_M = 1 To Nb4
                 If DComp1.DL1(Ni_M) > 0 Then
@@ -681,7 +681,7 @@ Cibl:
             ReDim IFI.Ident(0 To IFI.Nv, 0 To IFI.NiId)
             ReDim IFI.IdId(0 To IFI.NiId)
             ReDim IFI.IdId_Inv(0 To IFI.NiId)
-            IFI.Ident(0, 0) = "N° VCF" : IFI.Ident(1, 1) = "Code VCF"
+            IFI.Ident(0, 0) = "N° VCF" : IFI.Ident(1, 0) = "Code VCF"
             For Nai = 1 To IFI.NiId
                 IFI.Ident(0, Nai) = Nai : IFI.Ident(1, Nai) = UName(Nai)
                 IFI.IdId(Nai) = Nai : IFI.IdId_Inv(Nai) = Nai

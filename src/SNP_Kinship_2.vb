@@ -356,7 +356,7 @@ Partial Friend Class SNP_Kinship_2
                                 Pos_GT_I = 0
                             End If
                         Else
-                            For i = 0 To UBound(T_GT) - 1
+                            For i = 0 To UBound(T_GT)
                                 If T_GT(i) = "GT" Then
                                     Pos_GT_I = i
                                     Exit For
@@ -586,6 +586,7 @@ Partial Friend Class SNP_Kinship_2
                 Next ' Boucle X
             End If
 
+            If Nb_K < SC_Max Then IX_SC_En -= 1
             If IX_SC_En = 0 Then
                 Err_Proc = 999
             ElseIf Nb_K < SC_Max Then
@@ -638,6 +639,7 @@ Partial Friend Class SNP_Kinship_2
                 End With
             Next
         End If
+        If New_ID.Checked AndAlso Err_Proc = 0 Then Ecrit_DonC_New(IFI, Err_Proc)
         End_Time = TimeOfDay()
         Cursor = Cursors.Default
 
@@ -717,7 +719,7 @@ Partial Friend Class SNP_Kinship_2
             ReDim IFI.IdId(IFI.NiId)
             ReDim IFI.IdId_Inv(IFI.NiId)
             IFI.Ident(0, 0) = "N° VCF"
-            IFI.Ident(1, 1) = "Code VCF"
+            IFI.Ident(1, 0) = "Code VCF"
             For i = 1 To IFI.NiId
                 IFI.Ident(0, i) = i
                 IFI.Ident(1, i) = UName(i)

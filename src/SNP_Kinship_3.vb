@@ -305,7 +305,7 @@ Partial Friend Class SNP_Kinship_3
             If UBound(Ch_Sp) = 0 Then
                 If Ch_Sp(0) = "GT" Then GTPos = 0
             Else
-                For K = 0 To UBound(Ch_Sp) - 1
+                For K = 0 To UBound(Ch_Sp)
                     If Ch_Sp(K) = "GT" Then
                         GTPos = K
                         Exit For
@@ -584,6 +584,7 @@ Suite:
                 Next IP
             End If
 
+            If Nr < NSC Then K -= 1
             If K = 0 Then
                 NInd_Var = 999
             ElseIf Nr < NSC Then
@@ -635,6 +636,7 @@ Suite:
                 End With
             Next IP
         End If
+        If New_ID.Checked AndAlso NInd_Var = 0 Then Ecrit_DonC_New(IFI, NInd_Var)
         Top_End = TimeOfDay
         Me.Cursor = Cursors.Default
 
@@ -719,7 +721,7 @@ Suite:
                 ReDim .IdId_Inv(.NiId)
 
                 .Ident(0, 0) = "N° VCF"
-                .Ident(1, 1) = "Code VCF"
+                .Ident(1, 0) = "Code VCF"
                 For I = 1 To .NiId
                     .Ident(0, I) = CStr(I)
                     .Ident(1, I) = UName(I)

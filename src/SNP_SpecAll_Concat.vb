@@ -146,6 +146,7 @@ Partial Friend Class SNP_SpecAll_Concat
         Annul = True
         ' Loading the current entry lets the dialog edit it in place.
         CurGroup = VGroup(Cur_Cs)
+        CurGroup.UNb = 0
 
 
         SNP_SpecAll_CHX.ShowDialog()
@@ -468,13 +469,14 @@ Partial Friend Class SNP_SpecAll_Concat
 
 
             ' The entries are walked in position order. NA1 to NB1 spans one run of equal
-            ' positions, and a run is written when the next different position is reached.
+            ' positions, and a run is written when the next different position or the chromosome's
+            ' end is reached.
             NA1 = 1
             GPos1 = ChrTot(I).Pos(IpTot(1)).Pos
 
-            For NI = 1 To NiMax
+            For NI = 1 To NiMax + 1
 
-                GPos2 = ChrTot(I).Pos(IpTot(NI)).Pos
+                If NI > NiMax Then GPos2 = -1 Else GPos2 = ChrTot(I).Pos(IpTot(NI)).Pos
                 If GPos2 <> GPos1 Then
                     ReDim SL(NCol)
                     SL(0) = ChrTot(I).Chrom

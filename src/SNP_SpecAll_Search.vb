@@ -490,7 +490,7 @@ Sortie:
                         Code_Gt = 0
                     End If
                 Else
-                    For C1 = 0 To UBound(Ch) - 1
+                    For C1 = 0 To UBound(Ch)
                         If Ch(C1) = "GT" Then
                             Code_Gt = C1
                             Exit For
@@ -682,7 +682,7 @@ Sortie:
                             Ch(8 + C1) = Gen(C1)
                         Next
 
-                        Print(NF2, Join(Ch, vbTab) & vbTab & Ch1(406) & vbCrLf)
+                        Print(NF2, Join(Ch, vbTab) & vbCrLf)
                         Nrec_End += 1   ' Number of records in output file
                     End If
 

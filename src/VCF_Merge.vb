@@ -523,7 +523,7 @@ Friend Class VCF_Merge
                     I_SOR = -1
                     I_MQ = -1
 
-                    For Jr = 0 To UBound(Chaine_AD) - 1
+                    For Jr = 0 To UBound(Chaine_AD)
                         If Strings.Left(Chaine_AD(Jr), 2) = "QD" Then
                             I_QD = Jr
                             T_QD = True
@@ -531,7 +531,7 @@ Friend Class VCF_Merge
                         End If
                     Next Jr
 
-                    For Jr = 0 To UBound(Chaine_AD) - 1
+                    For Jr = 0 To UBound(Chaine_AD)
                         If Strings.Left(Chaine_AD(Jr), 2) = "FS" Then
                             I_FS = Jr
                             T_FS = True
@@ -539,7 +539,7 @@ Friend Class VCF_Merge
                         End If
                     Next Jr
 
-                    For Jr = 0 To UBound(Chaine_AD) - 1
+                    For Jr = 0 To UBound(Chaine_AD)
                         If Strings.Left(Chaine_AD(Jr), 3) = "SOR" Then
                             I_SOR = Jr
                             T_SOR = True
@@ -549,7 +549,7 @@ Friend Class VCF_Merge
 
                     ' The MQ search includes "=" so that keys such as MQRankSum are not taken. The
                     ' QD, FS and SOR searches match on the key prefix only.
-                    For Jr = 0 To UBound(Chaine_AD) - 1
+                    For Jr = 0 To UBound(Chaine_AD)
                         If Strings.Left(Chaine_AD(Jr), 3) = "MQ=" Then
                             I_MQ = Jr
                             T_MQ = True
@@ -564,7 +564,7 @@ Friend Class VCF_Merge
                             IdA_PL = 0
                         End If
                     Else
-                        For Jr = 0 To UBound(Chaine_H) - 1
+                        For Jr = 0 To UBound(Chaine_H)
                             If Chaine_H(Jr) = "AD" Then
                                 IdA_PL = Jr
                                 Exit For
@@ -598,7 +598,7 @@ Friend Class VCF_Merge
                     I_SOR2 = -1
                     I_MQ2 = -1
 
-                    For Jr = 0 To UBound(Chaine_AD2) - 1
+                    For Jr = 0 To UBound(Chaine_AD2)
                         If Strings.Left(Chaine_AD2(Jr), 2) = "QD" Then
                             I_QD2 = Jr
                             T_QD2 = True
@@ -606,7 +606,7 @@ Friend Class VCF_Merge
                         End If
                     Next Jr
 
-                    For Jr = 0 To UBound(Chaine_AD2) - 1
+                    For Jr = 0 To UBound(Chaine_AD2)
                         If Strings.Left(Chaine_AD2(Jr), 2) = "FS" Then
                             I_FS2 = Jr
                             T_FS2 = True
@@ -614,7 +614,7 @@ Friend Class VCF_Merge
                         End If
                     Next Jr
 
-                    For Jr = 0 To UBound(Chaine_AD2) - 1
+                    For Jr = 0 To UBound(Chaine_AD2)
                         If Strings.Left(Chaine_AD2(Jr), 3) = "SOR" Then
                             I_SOR2 = Jr
                             T_SOR2 = True
@@ -622,7 +622,7 @@ Friend Class VCF_Merge
                         End If
                     Next Jr
 
-                    For Jr = 0 To UBound(Chaine_AD2) - 1
+                    For Jr = 0 To UBound(Chaine_AD2)
                         If Strings.Left(Chaine_AD2(Jr), 3) = "MQ=" Then
                             I_MQ2 = Jr
                             T_MQ2 = True
@@ -637,7 +637,7 @@ Friend Class VCF_Merge
                             IdA_PL2 = 0
                         End If
                     Else
-                        For Jr = 0 To UBound(Chaine_H2) - 1
+                        For Jr = 0 To UBound(Chaine_H2)
                             If Chaine_H2(Jr) = "AD" Then
                                 IdA_PL2 = Jr
                                 Exit For

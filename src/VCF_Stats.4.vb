@@ -637,28 +637,28 @@ Partial Friend Class VCF_Stats
             ' the equals sign, so keys such as MQRankSum do not match.
             i_ic0 = -1 : i_ic1 = -1 : i_ic2 = -1 : i_ic3 = -1
 
-            For L_i = 0 To UBound(S_Loc) - 1
+            For L_i = 0 To UBound(S_Loc)
                 If Strings.Left(S_Loc(L_i), 2) = "QD" Then
                     i_ic0 = L_i
                     B_QDOk = True
                     Exit For
                 End If
             Next
-            For L_i = 0 To UBound(S_Loc) - 1
+            For L_i = 0 To UBound(S_Loc)
                 If Strings.Left(S_Loc(L_i), 2) = "FS" Then
                     i_ic1 = L_i
                     B_FSOk = True
                     Exit For
                 End If
             Next
-            For L_i = 0 To UBound(S_Loc) - 1
+            For L_i = 0 To UBound(S_Loc)
                 If Strings.Left(S_Loc(L_i), 3) = "SOR" Then
                     i_ic2 = L_i
                     B_SOROk = True
                     Exit For
                 End If
             Next
-            For L_i = 0 To UBound(S_Loc) - 1
+            For L_i = 0 To UBound(S_Loc)
                 If Strings.Left(S_Loc(L_i), 3) = "MQ=" Then
                     i_ic3 = L_i
                     B_MQOk = True
@@ -676,7 +676,7 @@ Partial Friend Class VCF_Stats
                     i_Prfndr = 0
                 End If
             Else
-                For L_i = 0 To UBound(ST_Loc) - 1
+                For L_i = 0 To UBound(ST_Loc)
                     If ST_Loc(L_i) = "AD" Then
                         i_Prfndr = L_i
                         Exit For
@@ -691,7 +691,7 @@ Partial Friend Class VCF_Stats
             End If
 
             I_Q = -1
-            For L_i = 0 To UBound(ST_Loc) - 1
+            For L_i = 0 To UBound(ST_Loc)
                 If ST_Loc(L_i) = "GQ" Then
                     I_Q = L_i
                     B_QOk = True
@@ -1114,7 +1114,7 @@ Partial Friend Class VCF_Stats
 
                             ' Q_Loc stays 0 when GQ is absent or ".", so such accessions fall in
                             ' quality class 0.
-                            If I_Q = -1 Or I_Q > UBound(S_LigneS) - 1 Then GoTo VP
+                            If I_Q = -1 Or I_Q > UBound(S_LigneS) Then GoTo VP
                             If S_LigneS(I_Q) = "." Then GoTo VP
                             Q_Loc(L_i) = CInt(S_LigneS(I_Q))
 VP:
