@@ -17,6 +17,31 @@ Friend Class Ui
     Public OnModal As Func(Of Form, Boolean)
     Public Dir As String
 
+    ReadOnly Property Forms As Global.DraveNia.My.MyProject.MyForms
+        Get
+            Return Global.DraveNia.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Clicks a menu item with the files its dialogs will ask for, and waits until they are taken.</summary>
+    Sub Open(item As ToolStripMenuItem, ParamArray files As String())
+        For Each f In files
+            Me.Files.Enqueue(f)
+        Next
+        item.PerformClick()
+        WaitFor(Function() Me.Files.Count = 0)
+        Pump(100)
+    End Sub
+
+    ''' <summary>Clicks a button with the files its dialogs will ask for.</summary>
+    Sub Click(b As Button, ParamArray files As String())
+        For Each f In files
+            Me.Files.Enqueue(f)
+        Next
+        b.PerformClick()
+        Pump(50)
+    End Sub
+
     Shared Sub Run(body As Action(Of Ui))
         Dim failure As Exception = Nothing
         Dim t As New Thread(
