@@ -102,6 +102,19 @@ Friend Class Ui
         Return p
     End Function
 
+    ''' <summary>Chooses the named accessions in the open Choix_Individus window and validates.</summary>
+    Sub Choose(ParamArray names As String())
+        Dim c = Main.MdiChildren.OfType(Of Choix_Individus)().First(Function(f) f.Visible)
+        c.UnSelect_All.PerformClick()
+        Dim listU = CType(GetType(Choix_Individus).GetProperty("List_U", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c), ListView)
+        For Each it As ListViewItem In listU.Items
+            it.Selected = names.Contains(it.Text)
+        Next
+        c.Select_Select.PerformClick()
+        c.Valider.PerformClick()
+        Pump(50)
+    End Sub
+
     Private Shared Function Field(o As Object, t As Type, name As String) As Object
         Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
     End Function
