@@ -34,6 +34,11 @@ Partial Friend Class Graph_Distr_DP
 
     Dim Init As Boolean = True    'Init démarrage
 
+    ' What differs between the depth and the ploidy-ratio distribution files (Graph_Distr_PL): the
+    ' file filter and the number of fixed columns before the classes (the depth rows have Sum).
+    Protected Filtre As String = "Depth distribution (.txt)|Stats-DistrDepth-*.txt"
+    Protected NFix As Integer = 8
+
     Dim Retour As Integer, Repert1 As String, Repert2 As String, Repert3 As String, Repert4 As String, Fich3 As String, Fich1 As String, Fich2 As String, Fich4 As String
     Dim NInd_Excl As Integer
     Dim NIind_Name() As String
@@ -275,27 +280,27 @@ Partial Friend Class Graph_Distr_DP
                 LigneEntete = LineInput(1)
                 A_Param &= vbCrLf & LigneEntete
                 Tablo = Split(LigneEntete, vbTab)
-                Mn = CInt(Tablo(2))
+                Mn = Val(Replace(Tablo(2), ",", "."))
 
                 LigneEntete = LineInput(1)
                 A_Param &= vbCrLf & LigneEntete
                 Tablo = Split(LigneEntete, vbTab)
-                Stp = CInt(Tablo(2))
+                Stp = Val(Replace(Tablo(2), ",", "."))
 
                 LigneEntete = LineInput(1)
                 A_Param &= vbCrLf & LigneEntete
                 Tablo = Split(LigneEntete, vbTab)
-                Mx = CInt(Tablo(2))
+                Mx = Val(Replace(Tablo(2), ",", "."))
             Else
                 If Strings.Left(LigneEntete, 6) = "# NChr" Then
                     Tablo = Split(LigneEntete, vbTab)
-                    ' Columns 0 to 7 are fixed fields and each further column is one depth class,
+                    ' Columns 0 to NFix - 1 (7 for depth) are fixed fields and each further column is one class,
                     ' so 20 columns give VNb = 12. VC(0) keeps the header of column 7.
-                    VNb = UBound(Tablo) + 1 - 8
+                    VNb = UBound(Tablo) + 1 - NFix
                     ReDim VC(VNb)
                     ReDim VC_N(VNb)
                     For C_Cl = 0 To VNb
-                        VC(C_Cl) = Tablo(C_Cl + 7)
+                        VC(C_Cl) = Tablo(C_Cl + NFix - 1)
                     Next C_Cl
                     For C_Cl = 1 To VNb
                         ' Class x-values start at Mn and go up by Stp, so Mn = 0 and Stp = 5 give
@@ -355,9 +360,9 @@ Partial Friend Class Graph_Distr_DP
                 .MD = Tablo(4)
                 .ED = Tablo(5)
                 .NB = Tablo(6)
-                .Sum = Tablo(7)
+                If NFix = 8 Then .Sum = Tablo(7)
                 For Jn = 1 To VNb
-                    .V(Jn) = Tablo(Jn + 7)
+                    .V(Jn) = Tablo(Jn + NFix - 1)
                     ' Mx_V is the largest class count over all chromosomes and accessions. It
                     ' seeds Mx_Val and caps it in Mx_Val_Validating.
                     If .V(Jn) > Mx_V Then Mx_V = .V(Jn)
@@ -591,7 +596,7 @@ L0:
         FichDis.Text = "No selected file..."
 
         Chx_FichInit(Fich_Opt)
-        Fich_Opt.Filters = "Ploidy ration distribution (.txt)|Stats-DistrDepth-*.txt"
+        Fich_Opt.Filters = Filtre
         Fich_Opt.DialogTitle = "Choose the results file to view"
         Fich_Opt.FilterIndex = 1
         Chx_Fichier(Fich_Opt, Retour)

@@ -2335,8 +2335,8 @@ LEnd:
                     Sv_G_Page = G_Pg
                     Sv_Pg = Pg
                     ' The loop variable is the field Pg, which DrawG reads, so each DrawG below
-                    ' draws that page. CInt rounds to the nearest integer, halves to even: 27 / 10
-                    ' gives 3 pages, 24 / 10 gives 2.
+                    ' draws that page. The page count is rounded up: 27 / 10 and 24 / 10 both
+                    ' give 3 pages.
                     For Pg = 1 To CInt(Math.Ceiling(UNb / G_Pg))
                         G_1 = (Pg - 1) * G_Pg + 1
                         If G_1 + G_Pg > UNb Then

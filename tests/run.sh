@@ -2,7 +2,7 @@
 # Builds the program and its tests, then runs the tests under Mono (on Xvfb when there is no display).
 set -e
 cd "$(dirname "$0")/.."
-dotnet build tests/DraveNia.Tests/DraveNia.Tests.vbproj -nologo -v q
+dotnet build tests/DraveNia.Tests/DraveNia.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 export MONO_IOMAP=all
 set +e

@@ -115,6 +115,11 @@ Friend Class Ui
         Pump(50)
     End Sub
 
+    ''' <summary>Presses a mouse button on a control, for the handlers bound to MouseDown.</summary>
+    Shared Sub Mouse(c As Control, button As MouseButtons)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, 0, 0, 0)})
+    End Sub
+
     Private Shared Function Field(o As Object, t As Type, name As String) As Object
         Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
     End Function

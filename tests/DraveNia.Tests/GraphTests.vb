@@ -1,0 +1,62 @@
+Imports System.Windows.Forms.DataVisualization.Charting
+
+Public Class GraphTests
+    Shared Function Points(s As Series) As String()
+        Return s.Points.Select(Function(p) p.XValue.ToString(Globalization.CultureInfo.InvariantCulture) & "=" & p.YValues(0).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
+    End Function
+
+    <Fact>
+    Sub GlobalStatisticsShowsTheFileAndRecordsOneFilePerPage()
+        Ui.Run(
+            Sub(u)
+                StatsTests.RunStats(u)
+                u.Open(u.Main.GlobalStatistics, Path.Combine(u.Dir, "Stats-Global-run-001.txt"))
+                Dim g = u.Forms.Graph_Global
+                g.D_Type.SelectedItem = "Quality distrib.(5) / Accession"
+                u.Pump(50)
+                ' S1: the AD-last line has no GQ (bin 0), the 19 others GQ 99 (last bin).
+                Dim q = Points(g.Chart1.Series("S1"))
+                Assert.Equal(21, q.Length)
+                Assert.Equal("2.5=1", q(0))
+                Assert.Equal("102.5=19", q(20))
+                ' 4 accessions at 3 a page: 2 pages.
+                g.ACC_Page.SelectedIndex = 2
+                Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
+                Assert.Equal(2, Directory.GetFiles(Path.Combine(u.Dir, "Stats-Global-run-001"), "*.emf").Length)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub DepthDistributionShowsOneSeriesPerChromosome()
+        Ui.Run(
+            Sub(u)
+                StatsTests.RunStats(u)
+                u.Open(u.Main.TS_G_Depth_Distr, Path.Combine(u.Dir, "Stats-DistrDepth-run-001.txt"))
+                Dim g = u.Forms.Graph_Distr_DP
+                Dim p = Points(g.Chart1.Series("1-2"))
+                Assert.Equal(21, p.Length)
+                Assert.Equal({"0=8", "50=0"}, p.Take(2))
+                g.ACC_Page.SelectedIndex = 2
+                Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
+                Assert.Equal(2, Directory.GetFiles(Path.Combine(u.Dir, "Stats-DistrDepth-run-001-Abs"), "*.emf").Length)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub PloidyDistributionShowsTheRatioClassesFromHalf()
+        Ui.Run(
+            Sub(u)
+                StatsTests.RunStats(u)
+                u.Open(u.Main.TS_G_Ploidy_Distr, Path.Combine(u.Dir, "Stats-DistrPloidy-run-001.txt"))
+                Dim g = u.Forms.Graph_Distr_PL
+                g.Units.SelectedIndex = 2
+                u.Pump(50)
+                ' S3 on chr02: 8 sites at ratio 0.75; S3 on chr01: 11 homozygous sites in the last class (=1.000).
+                Dim p = Points(g.Chart1.Series("3-2"))
+                Assert.Equal(11, p.Length)
+                Assert.Equal("0.5=0", p(0))
+                Assert.Equal("0.75=8", p(5))
+                Assert.Equal("1=11", Points(g.Chart1.Series("3-1"))(10))
+            End Sub)
+    End Sub
+End Class
