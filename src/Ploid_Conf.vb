@@ -92,16 +92,16 @@ Friend Class Ploid_Conf
     End Class
 
     Private Fich1 As String
-    Private Fich2 As String
+    Friend Fich2 As String
     Private Fich3 As String
     Private Fich4 As String
     Private NFich As String
     Private Repert1 As String
-    Private Repert2 As String
+    Friend Repert2 As String
     Private Repert3 As String
     Private Repert4 As String
     Private Di As Boolean
-    Private RCh() As Chr
+    Friend RCh() As Chr
     Private Ch() As Chr
     Private New_V As Boolean
     Private NbWind As Short     ' Number of windows analysed
@@ -141,7 +141,7 @@ Friend Class Ploid_Conf
     Public Pl_Cf() As Pl_Chr
     Private MyIt As ListViewItem
     Private Modif As Boolean
-    Private CT As String
+    Friend CT As String
     Private NF As Integer
     Private Exc_Acc() As String
 
@@ -395,7 +395,7 @@ Suit_Maj_Data:
         TabMod.ListViewItemSorter = New ListViewItemComparerNA(0)
         TabMod.FullRowSelect = True
     End Sub
-    Private Sub Read_window(ByRef Retour As Integer)
+    Friend Sub Read_window(ByRef Retour As Integer)
         Dim W As Integer
 
         '---- Lecture d'un fichier window ----

@@ -59,4 +59,26 @@ Public Class GraphTests
                 Assert.Equal("1=11", Points(g.Chart1.Series("3-1"))(10))
             End Sub)
     End Sub
+
+    <Fact>
+    Sub WindowsStatsShowsAVariableAlongTheChromosome()
+        Ui.Run(
+            Sub(u)
+                ' 1 kb windows: chr01 has 0-1000 (9 sites) and 1000-2000 (3 sites).
+                StatsTests.RunStats(u, "1")
+                u.Open(u.Main.WindowsStats, Path.Combine(u.Dir, "Stats-Window-run-001.txt"))
+                Dim g = u.Forms.Graph_Window
+                g.Vars.SelectedItem = "NB"
+                Assert.Equal({"500=9", "1500=3"}, Points(g.Chart1.Series("S1")))
+                ' S3 is homozygous (F) on 8 of its 9 sites in the first window, on all 3 in the second.
+                g.V_Percent.Checked = True
+                g.Vars.SelectedItem = "F"
+                g.Units.SelectedIndex = 2
+                Dim s3 = g.Chart1.Series("S3").Points
+                Assert.Equal(800 / 9, s3(0).YValues(0), 3)
+                Assert.Equal(100, s3(1).YValues(0), 3)
+                g.Chroms.SelectedIndex = 1
+                Assert.Equal({"500=0"}, Points(g.Chart1.Series("S3")))
+            End Sub)
+    End Sub
 End Class

@@ -33,9 +33,10 @@ Public Class StatsTests
     End Function
 
     ''' <summary>Runs VCF Stats from the menu with the three procedures and both distributions.</summary>
-    Friend Shared Sub RunStats(u As Ui)
+    Friend Shared Sub RunStats(u As Ui, Optional windowKb As String = Nothing)
         u.Open(u.Main.VCFStats, StatsVcf(u))
         Dim f = u.Forms.VCF_Stats
+        If windowKb IsNot Nothing Then f.W_Size.Text = windowKb
         f.RG_Stats.Checked = True : f.RW_Stats.Checked = True : f.RD_Stats.Checked = True
         f.A_Depth_Distr.Checked = True : f.A_Ploidy_Distr.Checked = True
         u.Click(f.Run_Procs)
