@@ -46,6 +46,7 @@ Friend Class Filter_VCF_to_SNPVCF
     '
     Private Sub Set_OutputFile_Name()
         Repert2 = Repert1
+        Repert3 = Repert1
         ' Takes the name up to the first dot, so Fich1 must contain a dot. Example:
         ' "run1.filtered.vcf" with 50% and 12 of 40 samples gives
         ' "run1_SNP_50_PercentU_12-40_Units.vcf".

@@ -128,6 +128,14 @@ Friend Class VCF_Merge
         Next I
         ADN = ADNt
     End Sub
+    ''' <summary>
+    ''' The next line of a file, or "" with Fin set when no line is left: the pending line read
+    ''' ahead is still merged after the last LineInput has reached the end of the file.
+    ''' </summary>
+    Private Function Lire(ByVal F As Integer, ByRef Fin As Boolean) As String
+        If EOF(F) Then Fin = True : Return ""
+        Return LineInput(F)
+    End Function
     Private Sub Run_Procs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Run_Procs.Click
         Dim D As String
         Dim Chaine As String
@@ -363,10 +371,11 @@ Friend Class VCF_Merge
         ReDim Chaine_H(0)
         ReDim Chaine_H2(0)
 
-        While Not (EOF(FichVCF1) And EOF(FichVCF2))
+        Dim Fin1, Fin2 As Boolean
+        While Not (Fin1 And Fin2)
             Mx1 = False
 
-            If Not EOF(FichVCF1) Then
+            If Not Fin1 Then
                 Chaine1 = Split(Tx1, vbTab)
                 Chrom1 = Chaine1(0)
                 Pos1 = Chaine1(1)
@@ -400,12 +409,12 @@ Friend Class VCF_Merge
                 ' yields an accepted record.
                 If Not Mx1 Then
                     NbPc1 += 1
-                    Tx1 = LineInput(FichVCF1)
+                    Tx1 = Lire(FichVCF1, Fin1)
                     Continue While
                 End If
             End If
 
-            If Not EOF(FichVCF2) Then
+            If Not Fin2 Then
                 Chaine2 = Split(Tx2, vbTab)
                 Chrom2 = Chaine2(0)
                 Pos2 = Chaine2(1)
@@ -432,7 +441,7 @@ Friend Class VCF_Merge
                 End If
                 If Not Mx1 Then
                     NbPc2 += 1
-                    Tx2 = LineInput(FichVCF2)
+                    Tx2 = Lire(FichVCF2, Fin2)
                     Continue While
                 End If
             End If
@@ -442,10 +451,10 @@ Friend Class VCF_Merge
             Rez = 0
             ' Once file #1 is exhausted, file #2 records are written only in "all sites" mode and
             ' only while they are on Ref_C1. The first record anywhere else ends the merge.
-            If EOF(FichVCF1) Then
+            If Fin1 Then
                 If Chrom2 <> Ref_C1 OrElse Not SO_All.Checked Then Exit While
                 Rez = 2
-            ElseIf EOF(FichVCF2) Then
+            ElseIf Fin2 Then
                 ' Once file #2 is exhausted, file #1 records are written in "all" or "file #1"
                 ' mode only while they are on Ref_C2.
                 If Chrom1 <> Ref_C2 OrElse Not (SO_All.Checked Or SO_F1.Checked) Then Exit While
@@ -466,7 +475,7 @@ Friend Class VCF_Merge
                         Else
                             Nb_Excluded_Pos1 += 1
                             NbPc1 += 1
-                            Tx1 = LineInput(FichVCF1)
+                            Tx1 = Lire(FichVCF1, Fin1)
                             Continue While
                         End If
                     Else
@@ -476,7 +485,7 @@ Friend Class VCF_Merge
                         Else
                             Nb_Excluded_Pos2 += 1
                             NbPc2 += 1
-                            Tx2 = LineInput(FichVCF2)
+                            Tx2 = Lire(FichVCF2, Fin2)
                             Continue While
                         End If
                     End If
@@ -486,7 +495,7 @@ Friend Class VCF_Merge
                     Else
                         Nb_Excluded_Pos1 += 1
                         NbPc1 += 1
-                        Tx1 = LineInput(FichVCF1)
+                        Tx1 = Lire(FichVCF1, Fin1)
                         Continue While
                     End If
                 ElseIf Chrom2 = Ref_C1 Then
@@ -495,7 +504,7 @@ Friend Class VCF_Merge
                     Else
                         Nb_Excluded_Pos2 += 1
                         NbPc2 += 1
-                        Tx2 = LineInput(FichVCF2)
+                        Tx2 = Lire(FichVCF2, Fin2)
                         Continue While
                     End If
                 End If
@@ -579,7 +588,7 @@ Friend Class VCF_Merge
                         If Rez = 1 Then
                             Rez = 0
                             NbPc1 += 1
-                            Tx1 = LineInput(FichVCF1)
+                            Tx1 = Lire(FichVCF1, Fin1)
                             Continue While
                         Else
                             Rez = 2
@@ -651,7 +660,7 @@ Friend Class VCF_Merge
                         If Rez = 2 Then
                             Rez = 0
                             NbPc2 += 1
-                            Tx2 = LineInput(FichVCF2)
+                            Tx2 = Lire(FichVCF2, Fin2)
                             Continue While
                         Else
                             Rez = 1
@@ -693,7 +702,7 @@ Friend Class VCF_Merge
                             Nb_Excluded_Pos1 += 1
                             NbPc1 += 1
                             Rez = 0
-                            Tx1 = LineInput(FichVCF1)
+                            Tx1 = Lire(FichVCF1, Fin1)
                         Else
                             Rez = 2
                         End If
@@ -729,7 +738,7 @@ Friend Class VCF_Merge
                             Rez = 0
                             Nb_Excluded_Pos2 += 1
                             NbPc2 += 1
-                            Tx2 = LineInput(FichVCF2)
+                            Tx2 = Lire(FichVCF2, Fin2)
                         Else
                             Rez = 1
                         End If
@@ -756,7 +765,7 @@ Friend Class VCF_Merge
                         New_Chaine(2) = "1"
                         Nb_withdata_Pos1 += 1
                         NbPc1 += 1
-                        Tx1 = LineInput(FichVCF1)
+                        Tx1 = Lire(FichVCF1, Fin1)
 
                     ElseIf Rez = 2 Then
                         ' The fixed columns come from file #2 and its samples move to their
@@ -779,7 +788,7 @@ Friend Class VCF_Merge
                         New_Chaine(2) = "2"
                         Nb_withdata_Pos2 += 1
                         NbPc2 += 1
-                        Tx2 = LineInput(FichVCF2)
+                        Tx2 = Lire(FichVCF2, Fin2)
 
                     ElseIf Rez = 9 Then
                         ' Row 0 counts, for each allele column (0 = REF, 1..NbA = ALT), how many
@@ -832,9 +841,9 @@ Friend Class VCF_Merge
                             'no compatible position
                             Nb_Excluded_Pos_Ref += 1
                             NbPc1 += 1
-                            Tx1 = LineInput(FichVCF1)
+                            Tx1 = Lire(FichVCF1, Fin1)
                             NbPc2 += 1
-                            Tx2 = LineInput(FichVCF2)
+                            Tx2 = Lire(FichVCF2, Fin2)
                             Continue While
                         End If
 
@@ -1058,9 +1067,9 @@ Friend Class VCF_Merge
 
                         Nb_withdata_Pos += 1
                         NbPc1 += 1
-                        Tx1 = LineInput(FichVCF1)
+                        Tx1 = Lire(FichVCF1, Fin1)
                         NbPc2 += 1
-                        Tx2 = LineInput(FichVCF2)
+                        Tx2 = Lire(FichVCF2, Fin2)
                     End If
 
                     Chaine = Join(New_Chaine, vbTab)

@@ -135,15 +135,17 @@ Friend Class plc_Merge
         Else
         End If
 
-        ' Field 1 converts to Byte, so values outside 0 to 255 raise an error.
-        CHR1 = Tabn1(1)
-        POS1 = Tabn1(2)
-        DebP1 = Tabn1(4)
-        CHR2 = Tabn2(1)
-        POS2 = Tabn2(2)
-        DebP2 = Tabn2(4)
-
         Do While Not (EOF(N1) And EOF(N2))
+            ' Each pass starts on the CHR header lines held in STR1 and STR2.
+            Tabn1 = Split(STR1, vbTab)
+            Tabn2 = Split(STR2, vbTab)
+            ' Field 1 converts to Byte, so values outside 0 to 255 raise an error.
+            CHR1 = Tabn1(1)
+            POS1 = Tabn1(2)
+            DebP1 = Tabn1(4)
+            CHR2 = Tabn2(1)
+            POS2 = Tabn2(2)
+            DebP2 = Tabn2(4)
             If CHR1 = CHR2 And POS1 = POS2 Then
                 ' Of two matching headers, the one with the larger field 4 is written.
                 If DebP1 > DebP2 Then
