@@ -102,16 +102,16 @@ Friend Class Ui
         Return p
     End Function
 
-    ''' <summary>Chooses the named accessions in the open Choix_Individus window and validates.</summary>
+    ''' <summary>Chooses the named accessions in the open Choix_Individus (or _Cs) window and validates.</summary>
     Sub Choose(ParamArray names As String())
-        Dim c = Main.MdiChildren.OfType(Of Choix_Individus)().First(Function(f) f.Visible)
-        c.UnSelect_All.PerformClick()
-        Dim listU = CType(GetType(Choix_Individus).GetProperty("List_U", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c), ListView)
-        For Each it As ListViewItem In listU.Items
+        Dim c = Main.MdiChildren.First(Function(f) f.Visible AndAlso (TypeOf f Is Choix_Individus OrElse TypeOf f Is Choix_Individus_Cs))
+        Dim member = Function(n As String) c.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c)
+        CType(member("UnSelect_All"), Button).PerformClick()
+        For Each it As ListViewItem In CType(member("List_U"), ListView).Items
             it.Selected = names.Contains(it.Text)
         Next
-        c.Select_Select.PerformClick()
-        c.Valider.PerformClick()
+        CType(member("Select_Select"), Button).PerformClick()
+        CType(member("Valider"), Button).PerformClick()
         Pump(50)
     End Sub
 
