@@ -33,8 +33,8 @@ Friend Class Ui
         Pump(100)
     End Sub
 
-    ''' <summary>Clicks a button with the files its dialogs will ask for.</summary>
-    Sub Click(b As Button, ParamArray files As String())
+    ''' <summary>Clicks a button or menu item with the files its dialogs will ask for.</summary>
+    Sub Click(b As Object, ParamArray files As String())
         For Each f In files
             Me.Files.Enqueue(f)
         Next
@@ -66,8 +66,11 @@ Friend Class Ui
                 Finally
                     tick.Stop()
                     RemoveHandler Application.ThreadException, onError
-                    u.Main.Close()
-                    u.Main.Dispose()
+                    Try
+                        u.Main.Dispose()
+                    Catch ex As Exception
+                        Console.WriteLine("Closing: " & ex.Message)
+                    End Try
                 End Try
             End Sub)
         t.SetApartmentState(ApartmentState.STA)
