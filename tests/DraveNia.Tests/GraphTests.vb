@@ -19,6 +19,8 @@ Public Class GraphTests
                 Assert.Equal(21, q.Length)
                 Assert.Equal("2.5=1", q(0))
                 Assert.Equal("102.5=19", q(20))
+                ' Copy graph runs to its end (the EMF of the stand-in is read back as a Metafile).
+                Ui.Mouse(g.Copier_Graph, MouseButtons.Left)
                 ' 4 accessions at 3 a page: 2 pages.
                 g.ACC_Page.SelectedIndex = 2
                 Ui.Mouse(g.Record_Graphs, MouseButtons.Right)

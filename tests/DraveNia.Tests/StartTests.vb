@@ -21,4 +21,31 @@ Public Class StartTests
                 Next
             End Sub)
     End Sub
+
+    <Fact>
+    Sub WindowsMenuLaysOutAndClosesTheChildWindows()
+        Ui.Run(
+            Sub(u)
+                u.Main.ExtractPositionsAndBasesFromVCFToolStripMenuItem.PerformClick()
+                u.Main.Export_SNP.PerformClick()
+                u.Pump(200)
+                Dim a = u.Forms.VCF_Pos, b = u.Forms.SNP_TXT
+                u.Main.TileVerticalToolStripMenuItem.PerformClick()
+                u.Pump(50)
+                Assert.NotEqual(a.Left, b.Left)
+                Assert.Equal(a.Top, b.Top)
+                u.Main.TileHorizontalToolStripMenuItem.PerformClick()
+                u.Pump(50)
+                Assert.NotEqual(a.Top, b.Top)
+                Assert.Equal(a.Left, b.Left)
+                u.Main.CascadeToolStripMenuItem.PerformClick()
+                u.Pump(50)
+                Assert.NotEqual(a.Top, b.Top)
+                Assert.NotEqual(a.Left, b.Left)
+                u.Main.ArrangeIconsToolStripMenuItem.PerformClick()
+                u.Main.CloseAllToolStripMenuItem.PerformClick()
+                u.Pump(50)
+                Assert.Empty(u.Main.MdiChildren)
+            End Sub)
+    End Sub
 End Class
