@@ -484,6 +484,40 @@ L1:
         Exit Sub
     End Sub
     ''' <summary>
+    ''' Reads the accessions of a VCF file into UNb and UName, and selects them all in T_I_Sin.
+    ''' Retour is 1 when the file is not a VCF with a #CHROM line.
+    ''' </summary>
+    Sub Lect_VCF_Acc(ByVal Fichier As String, ByRef Retour As Integer)
+        Dim Ligne As String, V2() As String
+        FileOpen(1, Fichier, OpenMode.Input)
+        Retour = 1
+        Ligne = LineInput(1)
+        If Strings.Left(Ligne, 17) = "##fileformat=VCFv" Then
+            While Not EOF(1)
+                Ligne = LineInput(1)
+                If Strings.Left(Ligne, 6) = "#CHROM" Then
+                    V2 = Split(Ligne, vbTab)
+                    UNb = UBound(V2) - 8
+                    ReDim UName(0 To UNb)
+                    For Ind As Integer = 1 To UNb
+                        UName(Ind) = V2(Ind + 8)
+                    Next
+                    Retour = 0
+                    Exit While
+                End If
+            End While
+        End If
+        FileClose(1)
+        If Retour <> 0 Then Exit Sub
+        With T_I_Sin
+            ReDim .Indiv(0 To UNb), .Ind0(0 To UNb), .Ind1(0 To UNb), .Ind2(0 To UNb)
+            .Ni = UNb : .Nti = UNb
+            For Ind As Integer = 1 To UNb
+                .Ind0(Ind) = UName(Ind) : .Ind1(Ind) = Ind : .Ind2(Ind) = 1 : .Indiv(Ind) = Ind
+            Next
+        End With
+    End Sub
+    ''' <summary>
     ''' Chemin keeps the trailing separator ("\" or "/") and is also stored in NomRep. Ext starts after the first
     ''' dot of the name, so "a.b.txt" gives "B.TXT".
     ''' </summary>

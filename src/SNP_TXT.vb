@@ -27,7 +27,6 @@ Partial Friend Class SNP_TXT
 
     Private Sub Input_File_Click(sender As System.Object, e As System.EventArgs) Handles Input_File.Click
         Dim Ext As String = ""
-        Dim Ligne As String, V2() As String
         Select_Ind.Enabled = False : Output_File.Enabled = False : Run_Procs.Enabled = False
         File_VCF.Text = "No selected file..." : File_TXT.Text = "No selected file..."
         Chx_FichInit(Fich_Opt)
@@ -38,37 +37,12 @@ Partial Friend Class SNP_TXT
         If Retour <> 0 Then Exit Sub
         Fich1 = Fich_Opt.FileName
         NOMFICHIER(Fich1, Repert1, Fich1, Ext)
-        FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
-        Retour = 1
-        Ligne = LineInput(1)
-        If Strings.Left(Ligne, 17) = "##fileformat=VCFv" Then
-            While Not EOF(1)
-                Ligne = LineInput(1)
-                If Strings.Left(Ligne, 6) = "#CHROM" Then
-                    V2 = Split(Ligne, vbTab)
-                    UNb = UBound(V2) - 8
-                    ReDim UName(0 To UNb)
-                    For Ind As Integer = 1 To UNb
-                        UName(Ind) = V2(Ind + 8)
-                    Next
-                    Retour = 0
-                    Exit While
-                End If
-            End While
-        End If
-        FileClose(1)
+        Lect_VCF_Acc(Repert1 & "\" & Fich1, Retour)
         If Retour <> 0 Then Exit Sub
         SelectionI.Dispose() : SelectionI = New Choix_Individus
         SelectionI.MdiParent = TELLAVEL_Main
         NInd_Sel = UNb
         Ind_Sel.Text = NInd_Sel & "/" & UNb
-        With T_I_Sin
-            ReDim .Indiv(0 To UNb), .Ind0(0 To UNb), .Ind1(0 To UNb), .Ind2(0 To UNb)
-            .Ni = UNb : .Nti = UNb
-            For Ind As Integer = 1 To UNb
-                .Ind0(Ind) = UName(Ind) : .Ind1(Ind) = Ind : .Ind2(Ind) = 1 : .Indiv(Ind) = Ind
-            Next
-        End With
         Copy_Sel_I(T_I_Sin_L, T_I_Sin)
         Repert2 = Repert1 : File_VCF.Text = Fich1
         Select_Ind.Enabled = True : Output_File.Enabled = True
