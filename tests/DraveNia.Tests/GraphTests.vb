@@ -81,6 +81,9 @@ Public Class GraphTests
                 Assert.Equal(100, s3(1).YValues(0), 3)
                 g.Chroms.SelectedIndex = 1
                 Assert.Equal({"500=0"}, Points(g.Chart1.Series("S3")))
+                ' One accession a page: Record graphs writes 4 pictures of the variable.
+                Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
+                Assert.Equal(4, Directory.GetFiles(Path.Combine(u.Dir, "Stats-Window-run-001-F"), "*.emf").Length)
             End Sub)
     End Sub
 End Class
