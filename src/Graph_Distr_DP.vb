@@ -294,8 +294,9 @@ Partial Friend Class Graph_Distr_DP
             Else
                 If Strings.Left(LigneEntete, 6) = "# NChr" Then
                     Tablo = Split(LigneEntete, vbTab)
-                    ' Columns 0 to NFix - 1 (7 for depth) are fixed fields and each further column is one class,
-                    ' so 20 columns give VNb = 12. VC(0) keeps the header of column 7.
+                    ' Columns 0 to NFix - 1 are fixed fields (0 to 7 for depth, 0 to 6 for ploidy) and each
+                    ' further column is one class, so 20 depth columns give VNb = 12. VC(0) keeps the header
+                    ' of the last fixed column.
                     VNb = UBound(Tablo) + 1 - NFix
                     ReDim VC(VNb)
                     ReDim VC_N(VNb)
