@@ -629,8 +629,7 @@ Partial Friend Class Graph_Global
                         J = OUn(I)
                         If V_Abs.Checked Then                 ' Nb of Values
                             ' 21 quality bins drawn at step centres: bin 0 at 2.5, bin 20 at
-                            ' 102.5. This graph needs the accession quality section, since without
-                            ' it DQ is never allocated.
+                            ' 102.5. Without the accession quality section the bins stay at 0.
                             For SMJ = 0 To 20
                                 .Series(UName(J)).Points.AddXY((SMJ * 5) + 2.5, CDbl(Me.Ac(J).DQ(SMJ)))
                             Next SMJ
@@ -1384,6 +1383,7 @@ Partial Friend Class Graph_Global
                             ' given NIind_Name.
                             NIind_Name(UNb) = UName(UNb)
                             With Ac(UNb)
+                                ReDim .DQ(20)
                                 .Id = Li(1)
                                 .MD = CLng(Li(2))
                                 .ED = CLng(Li(3))
@@ -1486,7 +1486,7 @@ Partial Friend Class Graph_Global
                                 ST = LineInput(1)
                                 ' This section is optional. The loop keeps reading until Synthesis
                                 ' by Chromosome, and Pres_Q stays False when the quality title
-                                ' never appears; DQ is then never allocated.
+                                ' never appears; DQ then keeps the empty bins allocated with Ac.
                                 If Strings.Left(ST, 83) = "## Quality distribution by Accession (for all chromosomes) steps of 5 from 0 to 100" Then
                                     Pres_Q = True
                                     ST = LineInput(1)
@@ -1556,6 +1556,7 @@ Partial Friend Class Graph_Global
                                                 ' row only, with indices 0 to UNb.
                                                 ReDim Ch(NChr).Acc(UNb)
                                                 ReDim Ch(NChr).CAcc(UNb)
+                                                ReDim Ch(NChr).DQ(20)
                                                 Ch(NChr).b = Li(1)     ' Set the Name of chromosome with the name found
                                             End If
                                             ' A later row with the same chromosome number

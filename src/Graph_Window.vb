@@ -17,6 +17,7 @@ Partial Friend Class Graph_Window
     Dim RCh() As Ploid_Conf.Chr
     Dim NIind_Name() As String
     Dim OUn() As Integer
+    Dim UName() As String, UNb As Integer
     Dim G_Pg As Integer = 1, Pg As Integer = 1, Act_Acc As Integer = 1, G_1 As Integer, G_2 As Integer
 
     ' The variables that count sites, which can be shown in % of NB.
@@ -117,11 +118,14 @@ Partial Friend Class Graph_Window
         Fich1 = Fich_Opt.FileName
         NOMFICHIER(Fich1, Repert1, Fich1, FT1)
 
-        Dim PC As New Ploid_Conf
+        ' Read_window fills the module's UName and UNb: this window keeps them as its own and
+        ' gives the module back the accessions it had.
+        Dim PC As New Ploid_Conf, U0() As String = Déclarations.UName, N0 As Integer = Déclarations.UNb
         PC.Repert2 = Repert1 : PC.Fich2 = Fich1
         PC.Def_Pl.SelectedIndex = 0
         PC.Read_window(Retour)
-        RCh = PC.RCh : A_Param = PC.CT
+        RCh = PC.RCh : A_Param = PC.CT : UName = Déclarations.UName : UNb = Déclarations.UNb
+        Déclarations.UName = U0 : Déclarations.UNb = N0
         PC.Dispose()
         If Retour <> 0 Then Exit Sub
 

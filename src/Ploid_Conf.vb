@@ -490,34 +490,20 @@ Suit_Maj_Data:
                             Exc_Acc(J) = St(J)
                         Next J
                     End If
-                ElseIf Strings.Left(S, 50) = "## - Validation of alleles for an accession:" Then
-                    S = LineInput(NF)           '####################### Allele
-                    If Strings.Left(S, 50) = "## " & vbTab & "Only alleles with relative depth greater than:" Then
-                        CT &= S & vbCrLf
-                        ' Split with no argument splits on white space; the value read is the
-                        ' tenth token.
-                        St = S.Split
-                        AF = CShort(St(9))
-                        Al_Nb_Elim.Text = CStr(AF)
-                        S = LineInput(NF)
-                    End If
-                    If Strings.Left(S, 39) = "## " & vbTab & "Allele kept if present at least in:" Then
-                        CT &= S & vbCrLf
-                        St = S.Split
-                        Ni_Mall = CShort(St(9))
-                    End If
                 ElseIf Strings.Left(S, 19) = "## - Site Filters:" Then    '####################### Sites Filters
                     F_QD.Checked = False
                     F_FS.Checked = False
                     F_SOR.Checked = False
                     F_MQ.Checked = False
-                    ' The MQ line is the only exit from this loop, so it must come after the other
-                    ' filter lines. Reading past the end of the file raises an error that lands on
-                    ' L0.
+                    ' The allele-validation block follows the site filters, so reaching it is what
+                    ' ends this loop; that block is then read below. Reading past the end of the file
+                    ' raises an error that lands on L0.
                     Do
                         S = LineInput(NF)
                         CT &= S & vbCrLf
-                        If InStr(S, "## - Sites with QD value less than ") > 0 Then
+                        If Strings.Left(S, 45) = "## - Validation of alleles for an accession:" Then
+                            Exit Do
+                        ElseIf InStr(S, "## - Sites with QD value less than ") > 0 Then
                             F_QD.Checked = True
                             S = Replace(S, "## - Sites with QD value less than ", "")
                             S = Replace(S, " are excluded (If QD values available)", "")
@@ -541,7 +527,6 @@ Suit_Maj_Data:
                             S = Replace(S, " are excluded (If MQ values available)", "")
                             MQ = CInt(S)
                             V_MQ.Text = CStr(MQ)
-                            Exit Do
                         End If
                     Loop
                 ElseIf Strings.Left(S, 25) = "## - Mono allelic sites:" Then
@@ -612,6 +597,23 @@ Suit_Maj_Data:
                     CT &= S & vbCrLf
                     S = LineInput(NF)           '################################################
                     CT &= S & vbCrLf
+                End If
+                If Strings.Left(S, 50) = "## - Validation of alleles for an accession:" Then
+                    S = LineInput(NF)           '####################### Allele
+                    If Strings.Left(S, 50) = "## " & vbTab & "Only alleles with relative depth greater than:" Then
+                        CT &= S & vbCrLf
+                        ' Split with no argument splits on white space; the value read is the
+                        ' tenth token.
+                        St = S.Split
+                        AF = CShort(St(9))
+                        Al_Nb_Elim.Text = CStr(AF)
+                        S = LineInput(NF)
+                    End If
+                    If Strings.Left(S, 39) = "## " & vbTab & "Allele kept if present at least in:" Then
+                        CT &= S & vbCrLf
+                        St = S.Split
+                        Ni_Mall = CShort(St(9))
+                    End If
                 End If
             Loop
         End If

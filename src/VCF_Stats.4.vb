@@ -98,7 +98,7 @@ Partial Friend Class VCF_Stats
         Dim L_j As Long
         Dim NNi As Integer
         Dim B_SiteExc As Boolean
-        Dim L_Pos As Long, L_LastPD As Long
+        Dim L_Pos As Long, L_LastPD As Long, B_Recycl As Boolean
         Dim Den2 As Double, Hyp0 As Double, Hyp1 As Double, Hyp2 As Double
         Dim I_Dpth As Integer
         Dim I_Ind() As Integer
@@ -478,9 +478,9 @@ Partial Friend Class VCF_Stats
                         s_ChampE = s_ChampE & "## MD = Missing data" & vbTab & "ED = Excluded data" & vbTab & "NB = Valid data" & vbCrLf & "Sum = Total depth" & vbCrLf
                         s_ChampE = s_ChampE & "# NChr" & vbTab & "CHR" & vbTab & "NAcc" & vbTab & "Id" & vbTab & "MD" & vbTab & "ED" & vbTab & "NB" & vbTab & "Sum"
                         For L_i = 1 To .NB_Cl
-                            s_ChampE = s_ChampE & vbTab & "<" & (L_i * .Pl_Step)
+                            s_ChampE = s_ChampE & vbTab & "<" & (.VMin + L_i * .Pl_Step)
                         Next
-                        s_ChampE = s_ChampE & vbTab & ">=" & (.NB_Cl * .Pl_Step) & vbCrLf
+                        s_ChampE = s_ChampE & vbTab & ">=" & (.VMin + .NB_Cl * .Pl_Step) & vbCrLf
                         Print(NN_D_CHR(NNi), s_ChampE)
 
                     End With
@@ -1328,48 +1328,52 @@ VP:
 
                         If RW_Stats.Checked = True Then
                             ' Windows the current site has already passed are written and recycled
-                            ' first, so the second pass below can place this site in a recycled
-                            ' window. KB mode closes a window when POS >= PF. SNP mode closes it
+                            ' first, again and again until none is passed, so the second pass below
+                            ' can place this site in a recycled window. KB mode closes a window when POS >= PF. SNP mode closes it
                             ' when the site index L_Cpt5 passes NF. Out_W is called whether or not
                             ' the window received any site.
-                            For L_j = 0 To I_NbW                                    ' Traitement par interval
-                                With W_Pos(L_j)
-                                    If ((W_KB.Checked = True And L_Deb >= .PF) Or (W_SNP.Checked = True And L_Cpt5 > .NF)) Then ' 11/12/2018
-                                        Call Out_W(NoE3, NF, S_ChrPrec, W_Pos(L_j), B_SiteExc)       ' Edition du tableau W
-                                        .Active = False
-                                        .NP = 0            ' 20/11/2018
-                                        If W_SNP.Checked = True Then
-                                            ' In SNP mode PD and PF only record the positions of
-                                            ' the first and last sites added. PD is set again when
-                                            ' the first site arrives (NP = 0), and PF follows each
-                                            ' added site.
-                                            .PD = L_Deb   '26/06/2018
-                                            .PF = 0
-                                            ' In SNP mode the next window begins WS sites after
-                                            ' the last one handed out. Example: W = 100, WS = 80
-                                            ' gives windows over sites 1-100 and 81-180, and the
-                                            ' first one reopens as 161-260.
-                                            .ND = L_Pos + WS
-                                            L_Pos = .ND
-                                            .NF = .ND - 1 + W
-                                        Else
-                                            ' The recycled window starts one step after the
-                                            ' highest start handed out so far, so the windows keep
-                                            ' tiling the chromosome. Example: W = 10000, WS =
-                                            ' 8000, windows at 20000 and 28000. A site at POS
-                                            ' 30000 closes [20000, 30000) and reopens it as
-                                            ' [36000, 46000).
-                                            .PD = L_LastPD + WS     ' 20/08/2015
-                                            L_LastPD = .PD
-                                            .PF = .PD + W
+                            Do
+                                B_Recycl = False
+                                For L_j = 0 To I_NbW                                    ' Traitement par interval
+                                    With W_Pos(L_j)
+                                        If ((W_KB.Checked = True And L_Deb >= .PF) Or (W_SNP.Checked = True And L_Cpt5 > .NF)) Then ' 11/12/2018
+                                            B_Recycl = True
+                                            Call Out_W(NoE3, NF, S_ChrPrec, W_Pos(L_j), B_SiteExc)       ' Edition du tableau W
+                                            .Active = False
+                                            .NP = 0            ' 20/11/2018
+                                            If W_SNP.Checked = True Then
+                                                ' In SNP mode PD and PF only record the positions of
+                                                ' the first and last sites added. PD is set again when
+                                                ' the first site arrives (NP = 0), and PF follows each
+                                                ' added site.
+                                                .PD = L_Deb   '26/06/2018
+                                                .PF = 0
+                                                ' In SNP mode the next window begins WS sites after
+                                                ' the last one handed out. Example: W = 100, WS = 80
+                                                ' gives windows over sites 1-100 and 81-180, and the
+                                                ' first one reopens as 161-260.
+                                                .ND = L_Pos + WS
+                                                L_Pos = .ND
+                                                .NF = .ND - 1 + W
+                                            Else
+                                                ' The recycled window starts one step after the
+                                                ' highest start handed out so far, so the windows keep
+                                                ' tiling the chromosome. Example: W = 10000, WS =
+                                                ' 8000, windows at 20000 and 28000. A site at POS
+                                                ' 30000 closes [20000, 30000) and reopens it as
+                                                ' [36000, 46000).
+                                                .PD = L_LastPD + WS     ' 20/08/2015
+                                                L_LastPD = .PD
+                                                .PF = .PD + W
+                                            End If
+                                            ReDim .Ac(NInd_Sel)
+                                            For NNi = 1 To NInd_Sel
+                                                .Ac(NNi).Initialize()
+                                            Next
                                         End If
-                                        ReDim .Ac(NInd_Sel)
-                                        For NNi = 1 To NInd_Sel
-                                            .Ac(NNi).Initialize()
-                                        Next
-                                    End If
-                                End With
-                            Next
+                                    End With
+                                Next
+                            Loop While B_Recycl
 
                             '  11/12/2018
                             For L_j = 0 To I_NbW                                    ' Traitement par interval
@@ -1487,10 +1491,10 @@ VP:
                             If A_Depth_Distr.Checked = True Then
 
                                 ' Missing and excluded counts are added for every accession, but
-                                ' only accessions with reads are binned. Class = Int(depth /
+                                ' only accessions with reads are binned. Class = Int((depth - VMin) /
                                 ' Pl_Step), rounded to 6 decimals first and capped at NB_Cl. For
-                                ' example, with Pl_Step = 40 and NB_Cl = 25, depth 39 goes to 0,
-                                ' depth 40 to 1, and 1000 or more to 25.
+                                ' example, with VMin = 0, Pl_Step = 40 and NB_Cl = 25, depth 39 goes
+                                ' to 0, depth 40 to 1, and 1000 or more to 25.
                                 For L_i = 1 To NInd_Sel
                                     For NNi = 0 To NB_Distr_Dp
                                         With LOC_CHR_DEPTH(NNi)
@@ -1502,7 +1506,7 @@ VP:
                                                 .Acc(L_i).Nc = .Acc(L_i).Nc + I_NbI(L_i)
                                                 .Acc(L_i).SmDp = .Acc(L_i).SmDp + P_NItot(L_i)
 
-                                                I_IntQual = Int(Math.Round(P_NItot(L_i) / .Pl_Step, 6))
+                                                I_IntQual = Int(Math.Round((P_NItot(L_i) - .VMin) / .Pl_Step, 6))
                                                 If I_IntQual > .NB_Cl Then I_IntQual = .NB_Cl
 
                                                 .Acc(L_i).Nb(I_IntQual) += 1

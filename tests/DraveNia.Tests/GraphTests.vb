@@ -25,6 +25,13 @@ Public Class GraphTests
                 g.ACC_Page.SelectedIndex = 2
                 Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
                 Assert.Equal(2, Directory.GetFiles(Path.Combine(u.Dir, "Stats-Global-run-001"), "*.emf").Length)
+                ' A file without quality sections (no GQ) shows empty quality bins.
+                StatsTests.RunGapStats(u)
+                u.Click(g.Input_File, Path.Combine(u.Dir, "Stats-Global-gap-001.txt"))
+                g.D_Type.SelectedItem = "Quality distrib.(5) / Accession"
+                Assert.All(Points(g.Chart1.Series("S2")), Sub(p) Assert.EndsWith("=0", p))
+                g.D_Type.SelectedItem = "Quality distrib.(5) / Chromosome"
+                Assert.Equal(21, Points(g.Chart1.Series("chr01")).Count(Function(p) p.EndsWith("=0")))
             End Sub)
     End Sub
 
@@ -84,6 +91,14 @@ Public Class GraphTests
                 ' One accession a page: Record graphs writes 4 pictures of the variable.
                 Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
                 Assert.Equal(4, Directory.GetFiles(Path.Combine(u.Dir, "Stats-Window-run-001-F"), "*.emf").Length)
+                ' The window keeps its 4 accessions when VCF Stats reads a VCF of 2.
+                StatsTests.RunGapStats(u)
+                g.Units.SelectedIndex = 3
+                Assert.Equal("S4", g.Chart1.Series.Single().Name)
+                ' A window file written with the QD filter alone: the windows after the gap are there.
+                u.Click(g.Input_File, Path.Combine(u.Dir, "Stats-Window-gap-001.txt"))
+                g.Vars.SelectedItem = "NB"
+                Assert.Equal({"500=2", "3500=2"}, Points(g.Chart1.Series("S1")))
             End Sub)
     End Sub
 End Class

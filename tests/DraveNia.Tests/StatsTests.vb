@@ -42,6 +42,22 @@ Public Class StatsTests
         u.Click(f.Run_Procs)
     End Sub
 
+    ''' <summary>
+    ''' Runs VCF Stats on a VCF of 2 samples without GQ, only the QD filter, depths 30 to 100 in 5
+    ''' classes and 1 kb windows: chr01 has no site from 200 to 3500, S1 reads 40 then 80 at 3600.
+    ''' </summary>
+    Friend Shared Sub RunGapStats(u As Ui)
+        Dim site = Function(p As String, s1 As String) Tabs("chr01", p, ".", "A", "G", "50", "PASS", "QD=20", "GT:AD", s1, "0/0:40,0")
+        Dim vcf = u.Write("gap.vcf", "##fileformat=VCFv4.2", Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S2"),
+                          site("100", "0/1:20,20"), site("200", "0/1:20,20"), site("3500", "0/1:20,20"), site("3600", "0/1:40,40"))
+        Dim f = u.Forms.VCF_Stats
+        If f.Visible Then u.Click(f.Input_File, vcf) Else u.Open(u.Main.VCFStats, vcf)
+        f.W_Size.Text = "1" : f.NB_Cl_Dp.SelectedItem = "5" : f.F_QD.Checked = True
+        f.CBox_Low_Deep.Checked = True : f.Low_Deep.Text = "30" : f.CBox_High_Deep.Checked = True : f.High_Deep.Text = "100"
+        f.RG_Stats.Checked = True : f.RW_Stats.Checked = True : f.RD_Stats.Checked = True : f.A_Depth_Distr.Checked = True
+        u.Click(f.Run_Procs)
+    End Sub
+
     Shared Function Row(lines As String(), ParamArray start As String()) As String()
         Return lines.First(Function(l) l.StartsWith(Tabs(start) & vbTab)).Split(CChar(vbTab))
     End Function
@@ -68,6 +84,16 @@ Public Class StatsTests
                 Assert.Equal("8", Row(ploidy, "2", "chr02", "3")(7 + 5))
                 ' One 100 kb window per chromosome: chr01 from 0 to 100000 with 12 sites, S1 NB 12, mean depth 20.
                 Assert.Equal({"1", "chr01", "0", "100000", "12", "0", "0", "12", "20"}, Row(wind, "1", "chr01").Take(9))
+
+                ' After the gap every passed window is written, and the sites at 3500 and 3600 land in 3000-4000.
+                RunGapStats(u)
+                wind = File.ReadAllLines(Path.Combine(u.Dir, "Stats-Window-gap-001.txt"))
+                Assert.Equal({"0-1000-2", "1000-2000-0", "2000-3000-0", "3000-4000-2"},
+                             wind.Where(Function(l) l.StartsWith("1" & vbTab & "chr01")).Select(Function(l) String.Join("-", l.Split(CChar(vbTab)).Skip(2).Take(3))))
+                ' Depth classes of 15 from the minimum 30: S1's 40s in "<45", its 80 in "<90".
+                depth = File.ReadAllLines(Path.Combine(u.Dir, "Stats-DistrDepth-gap-001.txt"))
+                Assert.Equal({"<45", "<60", "<75", "<90", "<105", ">=105"}, Row(depth, "# NChr").Skip(8))
+                Assert.Equal({"3", "0", "0", "1", "0", "0"}, Row(depth, "1", "chr01", "1").Skip(8))
             End Sub)
     End Sub
 End Class
