@@ -483,9 +483,18 @@ L1:
         Response = MsgBox(Msg, DgDef, Title)
         Exit Sub
     End Sub
+    ''' <summary>Tells the user that the chosen file is not a VCF file.</summary>
+    Sub Msg_Not_VCF(ByVal Fichier As String)
+        Title = "Procedure aborted !"
+        Msg = Fichier & vbCrLf
+        Msg = Msg & "Is not identified as a VCF file..." & vbCrLf
+        Msg = Msg & "Please, select a correct file..." & vbCrLf
+        DgDef = MsgBoxStyle.Critical
+        Response = MsgBox(Msg, DgDef, Title)
+    End Sub
     ''' <summary>
     ''' Reads the accessions of a VCF file into UNb and UName, and selects them all in T_I_Sin.
-    ''' Retour is 1 when the file is not a VCF with a #CHROM line.
+    ''' Retour is 1, and the user is told, when the file is not a VCF with a #CHROM line.
     ''' </summary>
     Sub Lect_VCF_Acc(ByVal Fichier As String, ByRef Retour As Integer)
         Dim Ligne As String, V2() As String
@@ -508,7 +517,10 @@ L1:
             End While
         End If
         FileClose(1)
-        If Retour <> 0 Then Exit Sub
+        If Retour <> 0 Then
+            Msg_Not_VCF(Fichier)
+            Exit Sub
+        End If
         With T_I_Sin
             ReDim .Indiv(0 To UNb), .Ind0(0 To UNb), .Ind1(0 To UNb), .Ind2(0 To UNb)
             .Ni = UNb : .Nti = UNb

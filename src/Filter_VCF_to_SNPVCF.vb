@@ -529,6 +529,8 @@ AccessionSuivante_1:
                             ' Re-dimensioned per sample so counts from the previous sample do not
                             ' carry over.
                             ReDim NbCount(4)
+                            ' A missing accession (".") has no reads: its four counts stay 0.
+                            If Values(0) = "." Then ReDim Values(NbAllel - 1)
                             ' Determine reference allel
                             Select Case defaut1
                                 Case "A"
@@ -819,6 +821,8 @@ ligsuivante:
             FileOpen(2, Repert2 & "\" & Fich2, OpenMode.Output)
             Sauts1 = 0
             Sauts2 = 0
+            ' Header lines are written in their own branch: Suite, left by an earlier run, must not write them again.
+            Suite = False
             ' réécriture du fichier en ayant éliminé les erreurs et certains accessions
             Do Until EOF(1)
                 Lig = LineInput(1)

@@ -285,14 +285,14 @@ Friend Class VCF_Merge
         Chaine = Chaine & "Merge VCF files:" & vbCrLf
         Chaine = Chaine & "File #1 = " & Repert1 & "\" & Fich1 & vbCrLf
         Chaine = Chaine & "File #2 = " & Repert2 & "\" & Fich2 & vbCrLf
+        Chaine = Chaine & "Merged File = " & Repert3 & "\" & Fich3 & vbCrLf
         If SO_All.Checked Then
-            Chaine = Chaine & "Merged File = " & SO_All.Text & vbCrLf
+            Chaine = Chaine & "Merge option: " & SO_All.Text & vbCrLf
         ElseIf SO_Com.Checked Then
-            Chaine = Chaine & "Merged File = " & SO_Com.Text & vbCrLf
+            Chaine = Chaine & "Merge option: " & SO_Com.Text & vbCrLf
         ElseIf SO_F1.Checked Then
-            Chaine = Chaine & "Merged File = " & SO_F1.Text & vbCrLf
+            Chaine = Chaine & "Merge option: " & SO_F1.Text & vbCrLf
         End If
-        Chaine = Chaine & "Merge option: " & Repert3 & "\" & Fich3 & vbCrLf
         Print(NumLog, Chaine)
 
         D = ""
@@ -450,14 +450,15 @@ Friend Class VCF_Merge
             ' alone, 2 writes the file #2 record alone, and 9 merges a site present in both files.
             Rez = 0
             ' Once file #1 is exhausted, file #2 records are written only in "all sites" mode and
-            ' only while they are on Ref_C1. The first record anywhere else ends the merge.
+            ' only while they are on Ref_C1 or on file #1's last chromosome. The first record
+            ' anywhere else ends the merge.
             If Fin1 Then
-                If Chrom2 <> Ref_C1 OrElse Not SO_All.Checked Then Exit While
+                If (Chrom2 <> Ref_C1 And Chrom2 <> Chrom1) OrElse Not SO_All.Checked Then Exit While
                 Rez = 2
             ElseIf Fin2 Then
                 ' Once file #2 is exhausted, file #1 records are written in "all" or "file #1"
-                ' mode only while they are on Ref_C2.
-                If Chrom1 <> Ref_C2 OrElse Not (SO_All.Checked Or SO_F1.Checked) Then Exit While
+                ' mode only while they are on Ref_C2 or on file #2's last chromosome.
+                If (Chrom1 <> Ref_C2 And Chrom1 <> Chrom2) OrElse Not (SO_All.Checked Or SO_F1.Checked) Then Exit While
                 Rez = 1
             ElseIf Chrom1 = Chrom2 Or Chrom1 = Ref_C2 Or Chrom2 = Ref_C1 Then
                 If Chrom1 = Chrom2 Then

@@ -59,7 +59,10 @@ Partial Friend Class VCF_Pos
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
         Dim Ch1 As String = LineInput(1)
         FileClose(1)
-        If Microsoft.VisualBasic.Left(Ch1, 17) <> "##fileformat=VCFv" Then Exit Sub
+        If Microsoft.VisualBasic.Left(Ch1, 17) <> "##fileformat=VCFv" Then
+            Msg_Not_VCF(Repert1 & "\" & Fich1)
+            Exit Sub
+        End If
         Repert2 = Repert1
         File_VCF.Text = Fich1
         Output_File.Enabled = True

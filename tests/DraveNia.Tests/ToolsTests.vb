@@ -12,7 +12,9 @@ Public Class ToolsTests
             Sub(u)
                 Dim vcf = u.Write("run.vcf", ToolsTests.Vcf, Row("chr01", 100, "A", "G", "0/1:3,2", "0/0:5,0", "1/1:0,4"), Row("chr02", 7, "C", "T,G", "./.:.", "0/2:2,0,3", "0/0:6,0,0"))
                 Dim out = Path.Combine(u.Dir, "run_Pos.txt")
-                u.Open(u.Main.ExtractPositionsAndBasesFromVCFToolStripMenuItem, vcf)
+                u.Open(u.Main.ExtractPositionsAndBasesFromVCFToolStripMenuItem, u.Write("not.vcf", "CHROM"))
+                Assert.Contains("Is not identified as a VCF file", u.Messages.Single())
+                u.Click(u.Forms.VCF_Pos.Input_File, vcf)
                 u.Click(u.Forms.VCF_Pos.Output_File, out)
                 u.Click(u.Forms.VCF_Pos.Run_Procs)
                 Assert.Equal({"CHROM" & vbTab & "POS" & vbTab & "REF" & vbTab & "ALT", "chr01" & vbTab & "100" & vbTab & "A" & vbTab & "G", "chr02" & vbTab & "7" & vbTab & "C" & vbTab & "T,G"}, File.ReadAllLines(out))
@@ -28,7 +30,9 @@ Public Class ToolsTests
                                   String.Join(vbTab, {"chr01", "150", ".", "A", "C", "50", "PASS", ".", "AD", "3,0", "2,2", "0,5"}),
                                   Row("chr02", 7, "C", "T,G", "./.:.", "0/2:2,0,3", "1"))
                 Dim out = Path.Combine(u.Dir, "gt_SNP.txt")
-                u.Open(u.Main.Export_SNP, vcf)
+                u.Open(u.Main.Export_SNP, u.Write("not.vcf", "CHROM"))
+                Assert.Contains("Is not identified as a VCF file", u.Messages.Single())
+                u.Click(u.Forms.SNP_TXT.Input_File, vcf)
                 u.Forms.SNP_TXT.Select_Ind.PerformClick()
                 u.Pump(200)
                 u.Choose("S1", "S3")
@@ -93,7 +97,8 @@ Public Class ToolsTests
     Sub FilterExtractsTheChosenAccessionsIntoTheTsvFolder()
         Ui.Run(
             Sub(u)
-                u.Open(u.Main.FilterVCFToSNPUnits, u.Write("f.vcf", FilterVcf))
+                ' At chr01:500 the chosen S3 is missing (AD ".").
+                u.Open(u.Main.FilterVCFToSNPUnits, u.Write("f.vcf", FilterVcf, Tabs("chr01", "500", ".", "A", "G", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "./.:.")))
                 Dim fl = u.Forms.Filter_VCF_to_SNPVCF
                 fl.Select_Ind.PerformClick()
                 u.Pump(200)
@@ -108,6 +113,12 @@ Public Class ToolsTests
                 Dim acc = File.ReadAllLines(Path.Combine(tsvDir, "ACC-acc.tsv"))
                 Assert.Equal(Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S1-A", "S1-C", "S1-G", "S1-T", "S3", "S3-A", "S3-C", "S3-G", "S3-T"), acc(0))
                 Assert.Equal(Tabs("chr01", "100", ".", "A", "G", "50", "PASS", "NS=2;DP=17", "GT:AD", "5,5", "5", "0", "5", "0", "0,7", "0", "0", "7", "0"), acc(1))
+                Assert.Equal(Tabs("chr01", "500", ".", "A", "G", "50", "PASS", "NS=1;DP=10", "GT:AD", "5,5", "5", "0", "5", "0", ".", "0", "0", "0", "0"), acc.Last())
+                ' A filter run after the export writes each header line once.
+                u.Click(fl.FichTSV, Path.Combine(tsvDir, "acc.tsv"))
+                Dim snp = Path.Combine(u.Dir, fl.FichVCFname.Text)
+                u.Click(fl.Lancer)
+                Assert.Single(File.ReadAllLines(snp), Function(l) l.StartsWith("##fileformat"))
             End Sub)
     End Sub
 
@@ -119,11 +130,14 @@ Public Class ToolsTests
                 Dim v1 = u.Write("a.vcf", "##fileformat=VCFv4.2", hdr & vbTab & "S1" & vbTab & "S2",
                     Tabs("chr01", "100", ".", "A", "G", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "0/0:8,0"),
                     Tabs("chr01", "200", ".", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "1/1:0,8"),
-                    Tabs("chr01", "300", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4"))
+                    Tabs("chr01", "300", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4"),
+                    Tabs("chr02", "100", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4"))
                 Dim v2 = u.Write("b.vcf", "##fileformat=VCFv4.2", hdr & vbTab & "S3",
                     Tabs("chr01", "100", ".", "A", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,7"),
                     Tabs("chr01", "250", ".", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:3,3"),
-                    Tabs("chr01", "300", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,9"))
+                    Tabs("chr01", "300", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,9"),
+                    Tabs("chr02", "100", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,9"),
+                    Tabs("chr02", "410", ".", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:3,3"))
                 u.Open(u.Main.VCF_MergeFiles, v1)
                 Dim f = u.Forms.VCF_Merge
                 u.Click(f.Input_File_2, v2)
@@ -135,8 +149,19 @@ Public Class ToolsTests
                 Assert.Equal({Tabs("chr01", "100", "1-2", "A", "G,T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5,0", "0/0:8,0,0", "2/2:0,0,7"),
                               Tabs("chr01", "200", "1", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "1/1:0,8", ".:."),
                               Tabs("chr01", "250", "2", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", ".:.", ".:.", "0/1:3,3"),
-                              Tabs("chr01", "300", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4", "1/1:0,9")}, lines.Skip(4))
-                Assert.Contains("Common Positions between file #1 and file #2=" & vbTab & "2", File.ReadAllLines(Path.Combine(u.Dir, "Merge-a-b.log")))
+                              Tabs("chr01", "300", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4", "1/1:0,9"),
+                              Tabs("chr02", "100", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4", "1/1:0,9"),
+                              Tabs("chr02", "410", "2", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", ".:.", ".:.", "0/1:3,3")}, lines.Skip(4))
+                Dim log = File.ReadAllLines(Path.Combine(u.Dir, "Merge-a-b.log"))
+                Assert.Contains("Common Positions between file #1 and file #2=" & vbTab & "3", log)
+                Assert.Contains(log, Function(l) l.StartsWith("Merged File = ") AndAlso l.EndsWith("m.vcf"))
+                Assert.Contains(log, Function(l) l.StartsWith("Merge option: All sites"))
+                ' Swapped, the tail of file #1 is kept.
+                u.Click(f.Input_File_1, v2)
+                u.Click(f.Input_File_2, v1)
+                u.Click(f.FichVCF, Path.Combine(u.Dir, "m2.vcf"))
+                u.Click(f.Run_Procs)
+                Assert.StartsWith(Tabs("chr02", "410", "1"), File.ReadAllLines(Path.Combine(u.Dir, "m2.vcf")).Last())
             End Sub)
     End Sub
 
