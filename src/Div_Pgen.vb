@@ -70,6 +70,8 @@ Module Procedures_Générales
                                 Msg = "Only '.DON' files are allowed !"
                             Case "AFT"
                                 Msg = "Only '.AFT' files are allowed !"
+                            Case Else
+                                Msg = "Only '." & UCase(Fich.RequireExt) & "' files are allowed !"
                         End Select
                         DgDef = MsgBoxStyle.Information
                         Response = MsgBox(Msg, DgDef, Title)

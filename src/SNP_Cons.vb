@@ -435,6 +435,11 @@ FinRd:
                 Ord_GT = Split(I_Name(8), ":", -1, CompareMethod.Text)
 
 
+                ' The consensus values are cleared for every record: one without GT keeps "."
+                ReDim T_Cs_GT(N_CsT)
+                For Cur_Cs = 1 To N_CsT
+                    T_Cs_GT(Cur_Cs) = "."
+                Next
                 GT_Id = -1
                 If UBound(Ord_GT) = 0 Then
                     If Ord_GT(0) = "GT" Then GT_Id = 0
@@ -463,7 +468,6 @@ FinRd:
                         N_IGT(I) = DONN(GT_Id)
 
                     Next I
-                    ReDim T_Cs_GT(N_CsT)
                     For Cur_Cs = 1 To N_CsT
                         If T_Cs_Sel(Cur_Cs) Then
                             Ok_Chr = True

@@ -586,10 +586,11 @@ Partial Friend Class SNP_Kinship_2
                 Next ' Boucle X
             End If
 
-            If Nb_K < SC_Max Then IX_SC_En -= 1
+            ' Sco_Mi stays 0 until the table has been full: IX_SC_En is then the next free slot.
+            If Sco_Mi = 0 Then IX_SC_En -= 1
             If IX_SC_En = 0 Then
                 Err_Proc = 999
-            ElseIf Nb_K < SC_Max Then
+            ElseIf Sco_Mi = 0 Then
                 ReDim Preserve SCs(IX_SC_En)
             Else
                 IX_SC_En = SC_Max
@@ -880,10 +881,9 @@ Partial Friend Class SNP_Kinship_2
         Call Chx_FichInit(Fich_Opt)
         ' Default name is the VCF name without its last extension plus "_SNP_Kinship_2", e.g.
         ' "panel.v2.vcf" gives "panel.v2_SNP_Kinship_2".
-        Fich3 = Mid(Fich1, 1, InStrRev(Fich1, ".") - 1) & "_SNP_Kinship_2"
+        Fich_Opt.FileName = Mid(Fich1, 1, InStrRev(Fich1, ".") - 1) & "_SNP_Kinship_2"
         Fich_Opt.Filters = "Tabulated text file (.txt)|*.txt"
         Fich_Opt.InitDir = Repert3
-        Fich_Opt.FileName = Fich3
         Fich_Opt.RequireExt = "txt"
         Fich_Opt.DialogTitle = "Choose text file to create..."
         Fich_Opt.CancelError = True

@@ -333,7 +333,8 @@ Partial Friend Class SNP_Kinship_3
                 Next IL
                 For IL = 1 To NInd_Sel_PR
                     ST_1_Pa = Split(Data(8 + TabInd_Pa(IL)), ":")
-                    ST_Pa(IL) = ST_1_Pa(GTPos)
+                    ' A phased parent call is read as unphased: 1|1 as 1/1.
+                    ST_Pa(IL) = Replace(ST_1_Pa(GTPos), "|", "/")
                     If Microsoft.VisualBasic.Left(ST_Pa(IL), 1) = "." Then ST_Pa(IL) = "."
                 Next IL
 
@@ -584,10 +585,11 @@ Suite:
                 Next IP
             End If
 
-            If Nr < NSC Then K -= 1
+            ' Rscore stays 0 until the list has been full: K is then the next free slot.
+            If Rscore = 0 Then K -= 1
             If K = 0 Then
                 NInd_Var = 999
-            ElseIf Nr < NSC Then
+            ElseIf Rscore = 0 Then
                 ReDim Preserve SCs(K)
             Else
                 K = NSC
@@ -887,10 +889,9 @@ Suite:
 
         Call Chx_FichInit(Fich_Opt)
         ' The default name drops the text from the last dot on: run.vcf gives run_SNP_Kinship_3.
-        Fich3 = Mid$(Fich1, 1, InStrRev(Fich1, ".", -1, CompareMethod.Text) - 1) & "_SNP_Kinship_3"
+        Fich_Opt.FileName = Mid$(Fich1, 1, InStrRev(Fich1, ".", -1, CompareMethod.Text) - 1) & "_SNP_Kinship_3"
         Fich_Opt.Filters = "Tabulated text file (.txt)|*.txt"
         Fich_Opt.InitDir = Repert3
-        Fich_Opt.FileName = Fich3
         Fich_Opt.RequireExt = "txt"
         Fich_Opt.DialogTitle = "Choose text file to create..."
         Fich_Opt.CancelError = True

@@ -42,6 +42,9 @@ Public Class GenotypeTests
                     Function(l) If(l.StartsWith("#"), l, String.Join(vbTab, l.Split(CChar(vbTab)).Select(Function(c, i) If(i < 8, c, c.Substring(c.IndexOf(":") + 1)))))).ToArray())
                 u.Open(u.Main.SNPCalling, ad)
                 Dim sc = u.Forms.SNP_Call
+                ' A VCF given for the plc is refused with its own warning.
+                u.Click(sc.PLC_File, ad)
+                Assert.Equal("Only '.PLC' files are allowed !", u.Messages.Last())
                 u.Click(sc.PLC_File, plc)
                 Dim gt = Path.Combine(u.Dir, "gt.vcf")
                 u.Click(sc.Output_File, gt)
@@ -106,7 +109,8 @@ Public Class GenotypeTests
     Sub ConsensusAddsOneColumnPerConsensusGroup()
         Ui.Run(
             Sub(u)
-                u.Open(u.Main.Acc_Consnensus, u.Write("gt.vcf", GtVcf))
+                ' chr01:500 has no GT.
+                u.Open(u.Main.Acc_Consnensus, u.Write("gt.vcf", GtVcf, Tabs("chr01", "500", ".", "A", "G", "50", "PASS", ".", "AD", "9,0", "9,0", "0,9")))
                 Dim cs = u.Forms.SNP_Cons
                 u.Click(cs.PLC_File, u.Write("gt.plc", GtPlc))
                 cs.Cs_Ajout.PerformClick()
@@ -125,8 +129,8 @@ Public Class GenotypeTests
                 u.Click(cs.Output_File, Path.Combine(u.Dir, "gt-CS-.vcf"))
                 u.Click(cs.Run_Procs)
                 Dim lines = File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")).SkipWhile(Function(l) l.StartsWith("##")).Select(Function(l) l.Split(CChar(vbTab)).Last())
-                ' S1 and S2: the first genotype on a tie, the one present where S2 is missing.
-                Assert.Equal({"CS_12", "0/0", "0/0", "0/1", "1/1"}, lines)
+                ' S1 and S2: the first genotype on a tie, the one present where S2 is missing, none without GT.
+                Assert.Equal({"CS_12", "0/0", "0/0", "0/1", "1/1", "."}, lines)
             End Sub)
     End Sub
 
