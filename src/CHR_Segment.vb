@@ -1618,6 +1618,7 @@ L1:
         Saved_File.Text = F_Seg
 
         Mod_Id = False
+        Val_Changed = False
 
         Retour = 0
 
@@ -1864,6 +1865,9 @@ Pas:
 
             End While
 
+            ' Without a #CHROM line the file is not a .SpAl one.
+            If NbColB = 0 Then GoTo L1
+
             FileClose(IFree)
 
 
@@ -1896,6 +1900,7 @@ Pas:
 
             On Error GoTo 0
 
+            On Error GoTo L1
 
             While Not EOF(IFree)
 

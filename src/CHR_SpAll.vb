@@ -1047,6 +1047,8 @@ L1:
             End If
         Loop
 
+        ' Without a #CHROM line the file is not a .SpAl one.
+        If LF = 0 Then GoTo L1
         FileClose(lK)
         If ER1 Then
             Title = "Wrong file type !"
@@ -1344,14 +1346,16 @@ L1:
 
             GB_Size.Enabled = True
             ' Concatenated data already hold one value per site, so the window controls are locked
-            ' at size 1.
+            ' at size 1, and they hold no data number to view.
             If FConcat Then
                 W_SNP.Checked = True
                 W_KB.Enabled = False
                 W_SNP.Enabled = False
                 W_Size.Text = 1
+                W_Len = 1
                 W_Size.Enabled = False
                 W_Step.Enabled = False
+                DN.Checked = False
                 DN.Enabled = False
             Else
                 W_KB.Enabled = True

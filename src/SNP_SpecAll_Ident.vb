@@ -194,7 +194,8 @@ Partial Friend Class SNP_SpecAll_Ident
             Dim Sp() As String = CType(Sites(Col(0) & vbTab & Col(1)), String())
             Dim SpAlt() As String = Split(Sp(4), ",")
             Dim GrBase(NGr) As String
-            S = Col(0) & vbTab & Col(1) & vbTab & Col(3) & vbTab & Col(4)
+            ' REF and ALT are the -SpAl.vcf's, the ones its group genotypes refer to.
+            S = Col(0) & vbTab & Col(1) & vbTab & Sp(3) & vbTab & Sp(4)
             For G As Integer = 1 To NGr
                 S &= vbTab & Sp(8 + G)
                 GrBase(G) = Base_Of(Sp(8 + G), Sp(3), SpAlt)

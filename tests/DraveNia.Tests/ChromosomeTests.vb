@@ -20,6 +20,10 @@ Public Class ChromosomeTests
         Return u.Write("pop.SpAl", rows.ToArray())
     End Function
 
+    Friend Shared Function Plc(u As Ui) As String
+        Return u.Write("p.plc", "## d", "## Ploidy configuration description:", Tabs("CHR", "1", "chr01", "0", "1000"), Tabs("Acc", "1", "X1", "2"))
+    End Function
+
     Shared Function XStrips(c As DataVisualization.Charting.Chart) As String()
         Return c.ChartAreas.SelectMany(Function(a) a.AxisX.StripLines.Select(Function(s) a.Name & ":" & s.IntervalOffset.ToString(Globalization.CultureInfo.InvariantCulture))).ToArray()
     End Function
@@ -28,8 +32,12 @@ Public Class ChromosomeTests
     Sub SpecificAllelesRepresentationShowsGroupFrequenciesAndKeepsLimitsByChromosome()
         Ui.Run(
             Sub(u)
-                u.Open(u.Main.Chromosome_Painting, GroupedSpAl(u))
+                ' A .plc is refused with the format message.
+                u.Open(u.Main.Chromosome_Painting, Plc(u))
+                Assert.Contains("not at the right format", u.Messages.Single())
+                u.Messages.Clear()
                 Dim f = u.Forms.CHR_SpAll
+                u.Click(f.Input_File, GroupedSpAl(u))
                 ' X1's G1 frequency along chr01 (positions in units of 10 kb): 1 on the first half, 0.5 after.
                 Dim g1 = f.Chart1.Series("G1-2").Points
                 Assert.Equal("chr01", f.Chart1.Series("G1-2").ChartArea)
@@ -62,8 +70,13 @@ Public Class ChromosomeTests
                                    Tabs("chr01", "100000", "A", "G", "0/0", "1/1", " 1-20", " 1-11"),
                                    Tabs("chr01", "400000", "A", "G", "1/1", ".", " 1-02", "."),
                                    Tabs("chr01", "800000", "C", "T", ".", "0/0", " 2-20", " 2-20"))
-                u.Open(u.Main.Chromosome_Painting, spal)
+                ' After a grouped file viewed with its data numbers: one value a site, no data number.
+                u.Open(u.Main.Chromosome_Painting, GroupedSpAl(u))
                 Dim f = u.Forms.CHR_SpAll
+                f.DN.Checked = True
+                u.Click(f.Input_File, spal)
+                Assert.False(f.DN.Checked)
+                Assert.Contains("Window size = 1 SNP", f.Chart1.Titles.Select(Function(t) t.Text))
                 f.Chroms.SelectedIndex = 1
                 u.Pump(50)
                 Dim opt = CType(Member(f, "Limits"), CHR_SpAll_Opt)
@@ -76,8 +89,13 @@ Public Class ChromosomeTests
         Ui.Run(
             Sub(u)
                 Dim lim = u.Write("pop.Limits", "#TELLAVEL-Div-LimitsFile", "2" & vbTab & "2", Tabs("chr02", "100", "0"), Tabs("chr01", "100", "0", "55"))
-                u.Open(u.Main.Chromosome_Segmentation, GroupedSpAl(u))
+                ' A .plc and a VCF are refused with the format message.
+                u.Open(u.Main.Chromosome_Segmentation, Plc(u))
                 Dim f = u.Forms.CHR_Segment
+                u.Click(f.Input_File, u.Write("v.vcf", "##fileformat=VCFv4.2", Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "X1"), Tabs("chr01", "100", ".", "A", "G", "50", "PASS", ".", "GT", "0/1")))
+                Assert.Equal(2, u.Messages.Where(Function(m) m.Contains("not at the right format")).Count())
+                u.Messages.Clear()
+                u.Click(f.Input_File, GroupedSpAl(u))
                 u.Click(f.Load_Limits, lim)
                 Assert.Equal({"chr01:55", "chr01:100"}, XStrips(f.Chart1))
                 Assert.Contains(0.5, f.Chart1.ChartAreas("chr01").AxisY.StripLines.Select(Function(s) s.IntervalOffset))
@@ -94,6 +112,8 @@ Public Class ChromosomeTests
                 click(pt(1, 1, 0), pt(1, 1, 2))
                 Dim seg = Path.Combine(u.Dir, "X1.Chr_Seg")
                 u.Click(f.Seg_New, seg)
+                ' Nothing left to lose right after the save.
+                u.Click(f.Clear_All)
                 Assert.Equal({Tabs("2", "chr01", "100"), Tabs("0", "1", "1", "-1", "-1"), Tabs("55", "2", "-1", "-1", "-1")},
                              File.ReadAllLines(seg).SkipWhile(Function(l) Not l.Contains("chr01")).Take(3))
                 u.Click(f.Seg_Open, seg)
