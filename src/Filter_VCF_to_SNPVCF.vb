@@ -821,7 +821,8 @@ ligsuivante:
             FileOpen(2, Repert2 & "\" & Fich2, OpenMode.Output)
             Sauts1 = 0
             Sauts2 = 0
-            ' Header lines are written in their own branch: Suite, left by an earlier run, must not write them again.
+            ' Header lines are written in their own branch: Suite, left on by an earlier run, must
+            ' not write them again.
             Suite = False
             ' réécriture du fichier en ayant éliminé les erreurs et certains accessions
             Do Until EOF(1)
