@@ -47,7 +47,7 @@ Class CHR_Segment_Opt
             End If
         End If
 
-        If Val_Lim.Text = "" Or Val_Lim.Text = "." Then Exit Sub
+        If Not IsNumeric(Val_Lim.Text) Then Exit Sub
         If CDbl(Val_Lim.Text) > 0 And Val_Lim.Text <> LimValues.Items(LimValues.Items.Count - 1).Text Then
             Add.Enabled = True
         End If
@@ -186,6 +186,11 @@ Class CHR_Segment_Opt
     Private Sub Modif_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Modif.Click
         ' Modify deletes the selected limit, then adds the typed value. The moved limit takes the
         ' settings of the segment before its new position.
+        If Not IsNumeric(Val_Lim.Text) Then Exit Sub
+        If CDbl(Val_Lim.Text) = 0 Then Exit Sub
+        For i = 0 To LimValues.Items.Count - 1
+            If i <> LimValues.SelectedItems.Item(0).Index AndAlso LimValues.Items.Item(i).Text = Val_Lim.Text Then Exit Sub
+        Next i
         Me.Del_Click(Me, New System.EventArgs())
         Me.Add_Click(Me, New System.EventArgs())
     End Sub
