@@ -17,7 +17,7 @@ Partial Friend Class CHR_SpAll_Opt
                 Del.Enabled = True
             End If
         End If
-        If Val_Lim.Text = "" Then 'Si la zone de saisie est vide
+        If Not IsNumeric(Val_Lim.Text) Then 'Si la saisie est vide ou n'est pas un nombre
             Exit Sub
         End If
         ' Add needs a positive value that no row already shows; rows are compared by their text as
@@ -111,6 +111,11 @@ Partial Friend Class CHR_SpAll_Opt
 
     Private Sub Modif_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Modif.Click
         ' Modify is delete then add; Add_Click reads Val_Lim, which still holds the edited value.
+        If Not IsNumeric(Val_Lim.Text) Then Exit Sub
+        If CSng(Val_Lim.Text) = 0 Then Exit Sub
+        For i = 0 To LimValues.Items.Count - 1
+            If i <> LimValues.SelectedItems(0).Index AndAlso LimValues.Items(i).Text = Val_Lim.Text Then Exit Sub
+        Next
         Del_Click(Me, New System.EventArgs())
         Add_Click(Me, New System.EventArgs())
     End Sub
