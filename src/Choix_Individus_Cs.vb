@@ -238,6 +238,7 @@ Handles Annuler.Click
     Private Sub Fermer()
         ' Fermer hides the form instead of closing it, so the same instance and its lists are
         ' reused. Activated runs again the next time it is shown.
+        Affiche = False
         SNP_Cons.Retour_Select_Ind()
         SNP_Cons.Enabled = True
         Me.Hide()
@@ -247,6 +248,8 @@ Handles Annuler.Click
         ' Init is True only during Load. Load calls this handler itself once its setup is
         ' finished.
         If Init Then Exit Sub
+        If Affiche Then Exit Sub
+        Affiche = True
         SNP_Cons.Enabled = False
 
         Dim I As Integer
@@ -584,6 +587,7 @@ Handles Annuler.Click
     Private Fich2 As String
     Private TT As String
     Private Init As Boolean
+    Private Affiche As Boolean
     Public IFI As New Ifiant
     Private Index_Ident As Short
     ''' <summary>
