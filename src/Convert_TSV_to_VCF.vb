@@ -120,6 +120,7 @@ Friend Class Convert_TSV_to_VCF
         If FichVCFname.Text <> "No selected file..." Then
             FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
             FileOpen(2, Repert2 & "\" & Fich2, OpenMode.Output)
+            Try
             Dim Texte As String
             Dim Lect As String
             Dim T_Lect() As String
@@ -317,8 +318,10 @@ Friend Class Convert_TSV_to_VCF
                     End If
                 End While
             End If
+            Finally
             FileClose(1)
             FileClose(2)
+            End Try
         End If
         Cursor = Cursors.Default
         Dim HF As Date = TimeOfDay
