@@ -1,5 +1,7 @@
 Option Compare Text
 
+Imports System.Runtime.InteropServices
+
 ''' <summary>
 ''' module pour dessin des graphiques sur presse-papier
 ''' </summary>
@@ -92,7 +94,7 @@ Module Graphique_Méta
         Dim lfClipPrecision As Byte
         Dim lfQuality As Byte
         Dim lfPitchAndFamily As Byte
-        <VBFixedArray(LF_FACESIZE)> Dim lfFaceName() As Byte
+        <VBFixedArray(LF_FACESIZE), MarshalAs(UnmanagedType.ByValArray, SizeConst:=LF_FACESIZE)> Dim lfFaceName() As Byte
         Public Sub Initialize()
             ' Initialize must run before the structure goes to CreateFontIndirect, because
             ' lfFaceName stays Nothing until then. An upper bound of LF_FACESIZE gives 33 bytes,
