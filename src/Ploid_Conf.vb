@@ -301,6 +301,7 @@ Suit_Maj_Data:
     End Sub
     Private Sub Acc_Upd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Acc_Upd.Click
         Dim K As Integer
+        If Modif Then Wr_Data()
         For K = 1 To NbChr
             ' Sets this accession's ploidy on every chromosome, replacing per-chromosome values.
             ' Position variations are kept.
@@ -353,6 +354,7 @@ Suit_Maj_Data:
         With TabMod
             .Items(.SelectedItems(0).Index).Text = Pos.Text
             .Items(.SelectedItems(0).Index).SubItems(1).Text = Pl_N.SelectedItem
+            .Sort()
         End With
         Modif = True
     End Sub
@@ -479,7 +481,7 @@ Suit_Maj_Data:
                         S = Replace(S, " accessions kept on ", vbTab)
                         St = Split(S, vbTab)
                         NInd_Sel = CInt(St(1))
-                        UNb = CInt(St(NF))
+                        UNb = CInt(St(2))
                         S = LineInput(NF)
                         CT &= S & vbCrLf
                         S = LineInput(NF)
