@@ -20,6 +20,7 @@ Friend Class Resultats
         Graphique = CreateGraphics()
         Texte = "Texte de mesure de largueur de caractères"
         TailleChaine = Graphique.MeasureString(Texte, PoliceCourant)
+        Graphique.Dispose()
         LarCar = TailleChaine.Width
         TailleCar = Len(Texte)
         ' Rounds the average character width up to whole pixels; e.g. 250 px over the 41-character
@@ -109,7 +110,7 @@ Friend Class Resultats
         End If
     End Sub
 
-    Private Sub Text1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
+    Private Sub Text1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text1.GotFocus
         'Pour éviter que la barre d'outils ne vole l'accélérateur avec la touche tab
         On Error Resume Next
         Dim i As Control
@@ -118,7 +119,7 @@ Friend Class Resultats
         Next i
     End Sub
 
-    Private Sub Text1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
+    Private Sub Text1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text1.LostFocus
         'Pour éviter que la barre d'outils ne vole l'accélérateur avec la touche tab
         On Error Resume Next
         Dim i As Control
