@@ -134,7 +134,7 @@ FinRd:
         ' flags therefore reach each consensus created after this load.
         If Retour = 0 Then
             Init = False
-            ReDim T_I_Cs_L(0)
+            ReDim Preserve T_I_Cs_L(N_CsT)
             Copy_Sel_I_Cs(T_I_Cs_L(0), T_I_Cs)
             Sel_ACC.Enabled = True
         Else
@@ -167,12 +167,16 @@ FinRd:
             Copy_Sel_I_Cs(T_I_Cs, T_I_Cs_L(Cur_Cs))
         Else
             Copy_Sel_I_Cs(T_I_Cs_L(Cur_Cs), T_I_Cs)
+            Dim Rw As Integer
+            For Rw = 0 To DataGrid_1.RowCount - 1
+                If DataGrid_1.Rows(Rw).Cells(0).Value = Cur_Cs Then Exit For
+            Next
             With DataGrid_1
-                .Rows(Cur_Cs - 1).Cells(0).Value = Cur_Cs
-                .Rows(Cur_Cs - 1).Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
-                .Rows(Cur_Cs - 1).Cells(2).Value = T_I_Cs_L(Cur_Cs).Cs_Nb & " / " & UNb
-                .Rows(Cur_Cs - 1).Cells(3).Value = T_I_Cs_L(Cur_Cs).Cs_MinNb & " / " & T_I_Cs_L(Cur_Cs).Cs_Nb
-                .Rows(Cur_Cs - 1).Cells(4).Value = T_I_Cs_L(Cur_Cs).Cs_PcCs & " %"
+                .Rows(Rw).Cells(0).Value = Cur_Cs
+                .Rows(Rw).Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
+                .Rows(Rw).Cells(2).Value = T_I_Cs_L(Cur_Cs).Cs_Nb & " / " & UNb
+                .Rows(Rw).Cells(3).Value = T_I_Cs_L(Cur_Cs).Cs_MinNb & " / " & T_I_Cs_L(Cur_Cs).Cs_Nb
+                .Rows(Rw).Cells(4).Value = T_I_Cs_L(Cur_Cs).Cs_PcCs & " %"
             End With
 
         End If
@@ -216,7 +220,9 @@ FinRd:
 
         With DataGrid_1
             If .RowCount = 0 Then
-                .Rows.Add()
+                R = New DataGridViewRow
+                R.CreateCells(DataGrid_1, Cur_Cs)
+                .Rows.Add(R)
                 Rp = 0
                 .Rows(Rp).Cells(0).Value = Cur_Cs
                 .Rows(Rp).Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
@@ -362,9 +368,9 @@ FinRd:
         Next
         ' The run description goes in front of the ploidy file header. The same block is then
         ' written to the log and, at the #CHROM line, into the new VCF.
-        CT = mess & CT
+        Dim CT_Run As String = mess & CT
         Print(NF3, StrDup(50, "-") & Environment.NewLine)
-        Print(NF3, CT)
+        Print(NF3, CT_Run)
 
         Dim Nl As Long = 0, N_OK As Long = 0, ChrI As String = "", N_Chr As Short = 0, Chr_Id As Short = -1, Ok_Chr As Boolean
         Dim NFICH3 As Integer
@@ -396,7 +402,7 @@ FinRd:
             If Strings.Left(mess, 2) = "##" Then
                 PrintLine(NFICH3, mess)
             ElseIf Strings.Left(mess, 6) = "#CHROM" Then
-                Print(NFICH3, CT)
+                Print(NFICH3, CT_Run)
                 I_Name = Split(mess, vbTab, -1, CompareMethod.Text)
                 For Cur_Cs = 1 To N_CsT
                     If T_Cs_Sel(Cur_Cs) Then
@@ -580,11 +586,11 @@ FinRd:
         FileClose(NF2)
         FileClose(NFICH3)
         NFICH3 = FreeFile()
-        ' From here Fich3 names the summary file, built by replacing the last extension:
-        ' "run-CS-.vcf" becomes "run-CS--EFF.txt". The closing message therefore reads the VCF
+        ' The summary file name is built from Fich3 by replacing the last extension:
+        ' "run-CS-.vcf" becomes "run-CS--EFF.txt". The closing message reads the VCF
         ' name from File_SNP.Text.
-        Fich3 = Mid(Fich3, 1, InStrRev(Fich3, ".", -1, CompareMethod.Text) - 1) & "-EFF.txt"
-        FileOpen(NFICH3, Repert3 & "\" & Fich3, OpenMode.Output)
+        Dim FichEff As String = Mid(Fich3, 1, InStrRev(Fich3, ".", -1, CompareMethod.Text) - 1) & "-EFF.txt"
+        FileOpen(NFICH3, Repert3 & "\" & FichEff, OpenMode.Output)
         For Cur_Cs = 1 To N_CsT
             If T_Cs_Sel(Cur_Cs) Then
                 mess = "Effectifs du consensus: " & T_I_Cs_L(Cur_Cs).CS_Name & vbCrLf
@@ -893,8 +899,8 @@ FinRd:
     End Sub
 
     Private Sub DataGrid_1_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_1.RowEnter
-        ' Row index 0 maps to Cur_Cs = 1, since slot 0 is the template.
-        Cur_Cs = e.RowIndex + 1
+        ' The slot number is read from column 0 of the row, since slot 0 is the template.
+        Cur_Cs = DataGrid_1.Rows(e.RowIndex).Cells(0).Value
         If Cur_Cs > 0 Then
             Cs_Edit.Enabled = True
             Cs_Suppr.Enabled = True
