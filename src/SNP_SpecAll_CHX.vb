@@ -109,7 +109,7 @@ Oops:
         ' Moves the alternate off the kept group: the second entry when the first is kept,
         ' otherwise the first.
         If Units.SelectedIndex = 0 Then
-            Units1.SelectedIndex = 1
+            If Units1.Items.Count > 1 Then Units1.SelectedIndex = 1
         Else
             Units1.SelectedIndex = 0
         End If
