@@ -205,6 +205,7 @@ Partial Friend Class VCF_Stats
                         .CPR.LH4 = .CPR.LH2
                     Else
                         LHT = 0
+                        LHP = 0
                         ' Strict comparisons mean a tie goes to the lower ploidy.
                         If .CPR.LH2 > LHT Then LHT = .CPR.LH2 : LHP = 2
                         If .CPR.LH3 > LHT Then LHT = .CPR.LH3 : LHP = 3
