@@ -305,7 +305,7 @@ Partial Class VCF_Stats
         ' the form is left unchanged, with Run still disabled.
         Ret_Code = 1
 
-        SArgV = LineInput(1)
+        If EOF(1) Then SArgV = "" Else SArgV = LineInput(1)
         ' Only a file whose first line starts with the fileformat tag is scanned. Option Compare
         ' Text makes this test case-insensitive.
         If (Microsoft.VisualBasic.Left(SArgV, 17) = "##fileformat=VCFv") Then
@@ -377,14 +377,14 @@ Partial Class VCF_Stats
             For I = 1 To UNb
                 .Items.Add(I)
             Next I
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
         With Allel_Percent
             .Items.Clear()
             For I = 1 To UNb
                 .Items.Add(I)
             Next I
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
 
         Set_OutputFile_Name()
