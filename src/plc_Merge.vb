@@ -23,26 +23,26 @@ Friend Class plc_Merge
         F10 = FreeFile()
         FileOpen(F10, Repert1 & "\" & Fich1, OpenMode.Input)
         ' The first line is read and discarded; only the second line is checked.
-        Fich11 = LineInput(F10)
-        Fich11 = LineInput(F10)
+        If Not EOF(F10) Then Fich11 = LineInput(F10)
+        If Not EOF(F10) Then Fich11 = LineInput(F10)
         FileClose(F10)
 
         'Vérification de compatibilité du fichier-2
         F20 = FreeFile()
         FileOpen(F20, Repert2 & "\" & Fich2, OpenMode.Input)
-        Fich22 = LineInput(F20)
-        Fich22 = LineInput(F20)
+        If Not EOF(F20) Then Fich22 = LineInput(F20)
+        If Not EOF(F20) Then Fich22 = LineInput(F20)
         FileClose(F20)
 
 
-        If Microsoft.VisualBasic.Left(Fich11, 45) <> "## Ploidy configuration file for SNP calling" Then
+        If Microsoft.VisualBasic.Left(Fich11, 44) <> "## Ploidy configuration file for SNP calling" Then
             Title = "Procedure aborted !"
             Msg = "1st file: " & Repert1 & "\" & Fich1 & vbCrLf
             Msg = Msg & "Is not identified as a plc file..." & vbCrLf
             Msg = Msg & "Please, select a correct file..." & vbCrLf
             DgDef = (vbCritical + vbOKOnly)
             Response = MsgBox(Msg, DgDef, Title)
-        ElseIf Microsoft.VisualBasic.Left(Fich22, 45) <> "## Ploidy configuration file for SNP calling" Then
+        ElseIf Microsoft.VisualBasic.Left(Fich22, 44) <> "## Ploidy configuration file for SNP calling" Then
             Title = "Procedure aborted !"
             Msg = "2nd file: " & Repert2 & "\" & Fich2 & vbCrLf
             Msg = Msg & "Is not identified as a plc file..." & vbCrLf
@@ -76,6 +76,7 @@ Friend Class plc_Merge
         Dim Tabn1, Tabn2 As String()
         Dim STR1 As String = ""
         Dim STR2 As String = ""
+        Dim Aborted As Boolean = False
         Err.Clear()
 
         Dim T0, T1 As Date
@@ -87,6 +88,7 @@ Friend Class plc_Merge
             .PB1.Visible = True
         End With
 
+        Try
         N1 = FreeFile()
         FileOpen(N1, Repert1 & "\" & Fich1, OpenMode.Input)
         N2 = FreeFile()
@@ -101,7 +103,7 @@ Friend Class plc_Merge
             If Microsoft.VisualBasic.Left(STR1, 36) = "## Ploidy configuration description:" Then
                 PrintLine(N3, STR1)
                 Exit Do
-            ElseIf Microsoft.VisualBasic.Left(STR1, 45) = "## Ploidy configuration file for SNP calling" Then
+            ElseIf Microsoft.VisualBasic.Left(STR1, 44) = "## Ploidy configuration file for SNP calling" Then
                 PrintLine(N3, STR1)
                 PrintLine(N3, STR1)
             Else
@@ -111,7 +113,7 @@ Friend Class plc_Merge
 
         ' File 2's header lines are written with a "#2-" prefix, except its description line,
         ' which is written as is.
-        Do While Not EOF(N1)
+        Do While Not EOF(N2)
             STR2 = LineInput(N2)
             If Microsoft.VisualBasic.Left(STR2, 36) = "## Ploidy configuration description:" Then
                 PrintLine(N3, STR2)
@@ -160,6 +162,7 @@ Friend Class plc_Merge
                 Msg = Msg & "Sorry..." & vbCrLf
                 DgDef = (vbCritical + vbOKOnly)
                 Response = MsgBox(Msg, DgDef, Title)
+                Aborted = True
                 Exit Do
             End If
 
@@ -185,9 +188,21 @@ Friend Class plc_Merge
             Loop
         Loop
 
-        FileClose(N1)
-        FileClose(N2)
-        FileClose(N3)
+        Finally
+            If N1 <> 0 Then FileClose(N1)
+            If N2 <> 0 Then FileClose(N2)
+            If N3 <> 0 Then FileClose(N3)
+        End Try
+
+        If Aborted Then
+            Kill(Repert3 & "\" & Fich3)
+            Me.Cursor = Cursors.Default
+            With TELLAVEL_Main
+                .Cursor = Cursors.Default
+                .PB1.Visible = False
+            End With
+            Exit Sub
+        End If
 
         If Err.Number = 0 Then GoTo BONFINMERGE_plc
         Me.Cursor = Cursors.Default
