@@ -459,7 +459,7 @@ Fin_Boucle:
         Dim L As String
         Dim LX() As String
         Dim UC, J As Long
-        L = LineInput(1)
+        If EOF(1) Then L = "" Else L = LineInput(1)
         Dim I As Integer
         ' Only a file whose first line starts with this header is read. Err stays 1 when no #CHROM
         ' line follows, and nothing is loaded.

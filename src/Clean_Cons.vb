@@ -100,7 +100,7 @@ Suite:
         NOMFICHIER(Fich1, Repert1, Fich1, Err_Valid)
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
         N = 1
-        Ch1 = LineInput(1)
+        If EOF(1) Then Ch1 = "" Else Ch1 = LineInput(1)
         ' Only files whose first line starts with "##fileformat=VCFv" are accepted. Otherwise the
         ' sub exits and output stays disabled.
         If Microsoft.VisualBasic.Left(Ch1, 17) = "##fileformat=VCFv" Then

@@ -502,7 +502,7 @@ L1:
         Dim Ligne As String, V2() As String
         FileOpen(1, Fichier, OpenMode.Input)
         Retour = 1
-        Ligne = LineInput(1)
+        If EOF(1) Then Ligne = "" Else Ligne = LineInput(1)
         If Strings.Left(Ligne, 17) = "##fileformat=VCFv" Then
             While Not EOF(1)
                 Ligne = LineInput(1)

@@ -117,7 +117,7 @@ Friend Class Filter_VCF_to_SNPVCF
         Dim Col() As String
         Dim Sauts As Long
         '  read status line = "##fileformat=VCFvx.x
-        ligne = LineInput(1)
+        If EOF(1) Then ligne = "" Else ligne = LineInput(1)
         ' The first line must start with "##fileformat=VCFv". Otherwise the file is rejected
         ' without reading further.
         If Strings.Left(ligne, 17) <> "##fileformat=VCFv" Then

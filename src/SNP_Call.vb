@@ -1216,7 +1216,7 @@ L_N:
         Dim Li As String
         Dim T_St() As String
         Dim NP As Long
-        Li = LineInput(1)
+        If EOF(1) Then Li = "" Else Li = LineInput(1)
         ' The file is accepted only if its first line starts with "##fileformat=VCFv".
         If Strings.Left(Li, 17) = "##fileformat=VCFv" Then
             Do While Not EOF(1)
@@ -1276,14 +1276,14 @@ L_N:
             For i = 1 To DraveNia.Déclarations.UNb
                 .Items.Add(i)
             Next i
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
         With Allel_Percent
             .Items.Clear()
             For i = 1 To DraveNia.Déclarations.UNb
                 .Items.Add(i)
             Next i
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
         ' On the first file Ni_MAll is still 0, which gives index -1 and no selection until
         ' Read_PLC sets it.

@@ -694,7 +694,7 @@ FinRd:
         NOMFICHIER(Fich1, Repert1, Fich1, Idf)
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
         NF1 = 1
-        Chaine_Indiv = LineInput(1)
+        If EOF(1) Then Chaine_Indiv = "" Else Chaine_Indiv = LineInput(1)
         ' "##fileformat=VCFv" is 17 characters, so any VCF version line passes. Anything else
         ' leaves NF1 = 1 and the load stops.
         If Strings.Left(Chaine_Indiv, 17) = "##fileformat=VCFv" Then

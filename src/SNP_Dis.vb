@@ -725,7 +725,7 @@ Cibl:
         NOMFICHIER(Fich1, Repert1, Fich1, Chem)
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
         Retour = 1
-        Ligne = LineInput(1)
+        If EOF(1) Then Ligne = "" Else Ligne = LineInput(1)
         ' Only a file whose first line starts with ##fileformat=VCFv is read. Its header must
         ' contain a #CHROM line, or Retour stays 1.
         If Strings.Left(Ligne, 17) = "##fileformat=VCFv" Then

@@ -776,7 +776,7 @@ Partial Friend Class SNP_Kinship_2
         ' Vérifier si c'est un "VCF" avec identif "##fileformat=VCFvX.Y"
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input, , OpenShare.Default, -1)
         VR = 1
-        Ch = LineInput(1)
+        If EOF(1) Then Ch = "" Else Ch = LineInput(1)
         ' Only files whose first line starts "##fileformat=VCFv" are accepted; otherwise, or when
         ' no #CHROM line follows, VR stays 1 and the selection controls stay disabled.
         If Strings.Left(Ch, 17) = "##fileformat=VCFv" Then

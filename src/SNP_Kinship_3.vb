@@ -781,7 +781,7 @@ Suite:
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
 
         ER = 1
-        ChL = LineInput(1)
+        If EOF(1) Then ChL = "" Else ChL = LineInput(1)
         ' Only a file whose first line starts with ##fileformat=VCFv is accepted. Every following
         ' header line, #CHROM included, is kept in CT and appended to the comments of the output
         ' files.

@@ -800,7 +800,7 @@ Sortie:
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
         '..........................
         Retour = 1
-        Txt = LineInput(1)
+        If EOF(1) Then Txt = "" Else Txt = LineInput(1)
 
         ' Only a file whose first line is a VCF fileformat line is accepted, and the search stops
         ' at the "#CHROM" header line.

@@ -47,11 +47,11 @@ Friend Class VCF_Merge
         Run_Procs.Enabled = False
         Num = FreeFile()
         FileOpen(Num, Repert1 & "\" & Fich1, OpenMode.Input)
-        Chaine1 = LineInput(Num)
+        If EOF(Num) Then Chaine1 = "" Else Chaine1 = LineInput(Num)
         FileClose(Num)
         Num = FreeFile()
         FileOpen(Num, Repert2 & "\" & Fich2, OpenMode.Input)
-        Chaine2 = LineInput(Num)
+        If EOF(Num) Then Chaine2 = "" Else Chaine2 = LineInput(Num)
         FileClose(Num)
         ' Under Option Compare Text this prefix check ignores case.
         If Strings.Left(Chaine1, 17) <> "##fileformat=VCFv" Then

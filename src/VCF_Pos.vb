@@ -57,7 +57,7 @@ Partial Friend Class VCF_Pos
         Fich1 = Fich_Opt.FileName
         NOMFICHIER(Fich1, Repert1, Fich1, Ext)
         FileOpen(1, Repert1 & "\" & Fich1, OpenMode.Input)
-        Dim Ch1 As String = LineInput(1)
+        Dim Ch1 As String = If(EOF(1), "", LineInput(1))
         FileClose(1)
         If Microsoft.VisualBasic.Left(Ch1, 17) <> "##fileformat=VCFv" Then
             Msg_Not_VCF(Repert1 & "\" & Fich1)
