@@ -3,6 +3,7 @@ Partial Class Choix_Individus
     Dim Comment As String
     Dim Repert2, Fich2 As String, TT As String
     Dim Init As Boolean
+    Dim Affiche As Boolean
     Public IFI As Ifiant
     Private Index_Ident As Short
     Private I, j As Short
@@ -299,6 +300,7 @@ Partial Class Choix_Individus
             SNP_SpecAll_Ident.Retour_Select_Ind()
             SNP_SpecAll_Ident.Enabled = True
         End If
+        Affiche = False
         Me.Hide()
 
     End Sub
@@ -311,6 +313,8 @@ Partial Class Choix_Individus
 
         ' Init stays True through Load, which does this same work itself.
         If Init = True Then Exit Sub
+        If Affiche Then Exit Sub
+        Affiche = True
         Appelant = T_Appelant
         If Appelant = "Filter_VCF_to_SNPVCF" Then
             Filter_VCF_to_SNPVCF.Enabled = False
