@@ -131,6 +131,26 @@ Public Class GenotypeTests
                 Dim lines = File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")).SkipWhile(Function(l) l.StartsWith("##")).Select(Function(l) l.Split(CChar(vbTab)).Last())
                 ' S1 and S2: the first genotype on a tie, the one present where S2 is missing, none without GT.
                 Assert.Equal({"CS_12", "0/0", "0/0", "0/1", "1/1", "."}, lines)
+                ' A second run writes the VCF and its summary again, each into its own file, with one description.
+                u.Click(cs.Run_Procs)
+                Assert.Single(File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")), Function(l) l.StartsWith("## Accession consensus name"))
+                Assert.StartsWith("Effectifs", File.ReadAllLines(Path.Combine(u.Dir, "gt-CS--EFF.txt")).First())
+                ' Consensus 2 deleted, the row of consensus 3 edits slot 3.
+                For n = 2 To 3
+                    cs.Cs_Ajout.PerformClick()
+                    u.Pump(100)
+                    u.Choose("S1", "S2")
+                Next
+                cs.DataGrid_1.CurrentCell = cs.DataGrid_1.Rows(1).Cells(0)
+                cs.Cs_Suppr.PerformClick()
+                cs.DataGrid_1.CurrentCell = cs.DataGrid_1.Rows(0).Cells(0)
+                cs.DataGrid_1.CurrentCell = cs.DataGrid_1.Rows(1).Cells(0)
+                cs.Cs_Edit.PerformClick()
+                u.Pump(100)
+                u.Main.MdiChildren.OfType(Of Choix_Individus_Cs)().First(Function(f) f.Visible).Cs_Name.Text = "CS_3"
+                u.Choose("S1", "S2")
+                u.Click(cs.Run_Procs)
+                Assert.Equal({"CS_12", "CS_3"}, File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")).First(Function(l) l.StartsWith("#CHROM")).Split(CChar(vbTab)).Skip(12))
             End Sub)
     End Sub
 
