@@ -180,6 +180,14 @@ Public Class ToolsTests
                 Assert.Equal({Tabs("CHR", "1", "chr01", "100", "1000"), Tabs("Acc", "1", "S1", "2"), Tabs("Acc", "2", "S2", "3"),
                               Tabs("CHR", "2", "chr02", "100", "1200"), Tabs("Acc", "1", "S1", "2"), Tabs("Acc", "2", "S2", "3")},
                              File.ReadAllLines(Path.Combine(u.Dir, "m.plc")).SkipWhile(Function(l) l.StartsWith("#")))
+                ' Chromosomes in another order: the merge stops, says so last and leaves no output.
+                Dim p3 = u.Write("p3.plc", "## d", "## Ploidy configuration file for SNP calling", "## y", "## Ploidy configuration description:",
+                                 Tabs("CHR", "2", "chr02", "100", "1200"), Tabs("Acc", "1", "S2", "3"), Tabs("CHR", "1", "chr01", "100", "900"), Tabs("Acc", "1", "S2", "3"))
+                u.Click(u.Forms.plc_Merge.Input_File_2, p3)
+                u.Click(u.Forms.plc_Merge.FichVCF, Path.Combine(u.Dir, "m3.plc"))
+                u.Click(u.Forms.plc_Merge.Run_Procs)
+                Assert.Contains("not in the same order", u.Messages.Last())
+                Assert.False(File.Exists(Path.Combine(u.Dir, "m3.plc")))
             End Sub)
     End Sub
 End Class
