@@ -29,6 +29,19 @@ Public Class GenotypeTests
                 Assert.Contains("## Ploidy configuration description:", plc)
                 Assert.Equal({Tabs("CHR", "1", "chr01", "0", "2000"), Tabs("Acc", "1", "S1", "2"), Tabs("Acc", "2", "S2", "2"), Tabs("Acc", "3", "S3", "2", "1000", "3"), Tabs("Acc", "4", "S4", "2"),
                               Tabs("CHR", "2", "chr02", "0", "1000")}, plc.SkipWhile(Function(l) l.StartsWith("#")).Take(6))
+                ' S4: a variation moved past the other stays in order, and both outlive a change of the accession's ploidy.
+                Dim pc = u.Forms.Ploid_Conf
+                pc.Units.SelectedIndex = 3
+                For Each v In {({"1500", "4"}), ({"500", "3"})}
+                    pc.Pos.Text = v(0) : pc.Pl_N.SelectedItem = v(1) : pc.Var_Add.PerformClick()
+                Next
+                pc.TabMod.Items(0).Selected = True
+                pc.Pos.Text = "1800"
+                pc.Var_Upd.PerformClick()
+                pc.Pl_A.SelectedItem = "3"
+                pc.Acc_Upd.PerformClick()
+                pc.Save_Conf.PerformClick()
+                Assert.Contains(Tabs("Acc", "4", "S4", "3", "1500", "4", "1800", "3"), File.ReadAllLines(Path.Combine(u.Dir, "run.plc")))
             End Sub)
     End Sub
 
