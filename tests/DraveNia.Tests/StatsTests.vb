@@ -94,6 +94,11 @@ Public Class StatsTests
                 depth = File.ReadAllLines(Path.Combine(u.Dir, "Stats-DistrDepth-gap-001.txt"))
                 Assert.Equal({"<45", "<60", "<75", "<90", "<105", ">=105"}, Row(depth, "# NChr").Skip(8))
                 Assert.Equal({"3", "0", "0", "1", "0", "0"}, Row(depth, "1", "chr01", "1").Skip(8))
+                ' S2 without a call in the window gets no ploidy of its own, not S1's.
+                Dim site = Function(p As String) Tabs("chr01", p, ".", "A", "G", "50", "PASS", "QD=20", "GT:AD", "0/1:20,20", "./.:.")
+                u.Click(u.Forms.VCF_Stats.Input_File, u.Write("miss.vcf", "##fileformat=VCFv4.2", Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S2"), site("100"), site("200")))
+                u.Click(u.Forms.VCF_Stats.Run_Procs)
+                Assert.Equal("0", Row(File.ReadAllLines(Path.Combine(u.Dir, "Stats-Window-miss-001.txt")), "1", "chr01").Last())
             End Sub)
     End Sub
 End Class
