@@ -49,6 +49,13 @@ Public Class ChromosomeTests
                 opt.Val_Lim.Text = "55"
                 opt.Add.PerformClick()
                 Assert.Equal({"chr01:55", "chr01:100"}, XStrips(f.Chart1))
+                ' Modify to 0 or to another limit keeps the limit.
+                opt.LimValues.Items(1).Selected = True
+                For Each v In {"0", "100"}
+                    opt.Val_Lim.Text = v
+                    opt.Modif.PerformClick()
+                Next
+                Assert.Equal({"chr01:55", "chr01:100"}, XStrips(f.Chart1))
                 Dim lim = Path.Combine(u.Dir, "pop.Limits")
                 u.Click(f.Limits_Save_As_NEW_File, lim)
                 Assert.Equal({"#TELLAVEL-Div-LimitsFile", Tabs("2", "2"), Tabs("chr02", "100", "0"), Tabs("chr01", "100", "0", "55")}, File.ReadAllLines(lim).Where(Function(l) l <> ""))
