@@ -603,11 +603,11 @@ L1:
         Line_Info &= "## saved in file: " & Fich3 & vbCrLf
         Line_Info &= "## All previous genotype will be cleared !" & vbCrLf
         If GT_Only.Checked Then Line_Info &= "## Only All genotype information are recorded in the file !" & vbCrLf
-        ' CT now starts with the run description; it goes to the log and, below, into the output
+        ' The run description goes in front of CT; both go to the log and, below, into the output
         ' header.
-        CT = Line_Info & CT
+        Dim CT_Run As String = Line_Info & CT
         Print(Num_Fich, StrDup(50, "-") & vbCrLf)
-        Print(Num_Fich, CT)
+        Print(Num_Fich, CT_Run)
         FileClose(Num_Fich)
         Dim SNP_C, SNP_W As Long
         Dim NomChr As String
@@ -634,7 +634,7 @@ L1:
             If Strings.Left(Line, 2) = "##" Then
                 PrintLine(NF, Line)
             ElseIf Strings.Left(Line, 6) = "#CHROM" Then
-                Print(NF, CT)
+                Print(NF, CT_Run)
                 PrintLine(NF, Line)
                 Exit Do
             End If

@@ -70,6 +70,9 @@ Public Class GenotypeTests
                 Assert.Equal("0/1", cell("chr01", "1000", 1))
                 ' AD last in FORMAT is read too.
                 Assert.Equal({"0/1", "0/0", "0/1"}, {1, 2, 3}.Select(Function(a) cell("chr02", "400", a)))
+                ' A second run describes itself once.
+                u.Click(sc.Run_Procs)
+                Assert.Single(File.ReadAllLines(gt), Function(l) l.StartsWith("## SNP calling on file:"))
             End Sub)
     End Sub
 
