@@ -114,7 +114,9 @@ Partial Friend Class SNP_SpecAll_Concat
         With DataGrid_1
 
             If .RowCount = 0 Then
-                .Rows.Add()
+                R = New DataGridViewRow
+                R.CreateCells(DataGrid_1, Cur_Cs)
+                .Rows.Add(R)
                 Dim NRow As Single = 0
                 ' Column 0 stores the slot number, which Cs_Suppr reads back to find the entry.
                 .Rows(NRow).Cells(0).Value = Cur_Cs
@@ -653,8 +655,8 @@ Partial Friend Class SNP_SpecAll_Concat
     End Sub
 
     Private Sub DataGrid_1_RowEnter(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_1.RowEnter
-        ' The row index is zero-based while slots start at 1, so row 0 selects slot 1.
-        Cur_Cs = e.RowIndex + 1
+        ' The slot number is read from column 0 of the row, since a deletion leaves other slots in place.
+        Cur_Cs = DataGrid_1.Rows(e.RowIndex).Cells(0).Value
 
         If Cur_Cs > 0 Then
             Cs_Edit.Enabled = True
