@@ -192,7 +192,7 @@ FinRd:
 
 
     Private Sub Cs_Ajout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cs_Ajout.Click
-        Dim I As Short, S As Short, Rp As Single, IC As Short
+        Dim I As Short, S As Short, IC As Short
 
         ' Slots 1 to N_CsT hold consensus definitions; T_Cs_Sel marks those in use and N_Cs counts
         ' them. With no gap a new slot is appended, otherwise the first freed slot is reused. Slot
@@ -219,27 +219,19 @@ FinRd:
 
 
         With DataGrid_1
+            ' The row gets its values before it is added, since adding the first row enters it.
             If .RowCount = 0 Then
                 R = New DataGridViewRow
-                R.CreateCells(DataGrid_1, Cur_Cs)
-                .Rows.Add(R)
-                Rp = 0
-                .Rows(Rp).Cells(0).Value = Cur_Cs
-                .Rows(Rp).Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
-                .Rows(Rp).Cells(2).Value = T_I_Cs_L(Cur_Cs).Cs_Nb & " / " & UNb
-                .Rows(Rp).Cells(3).Value = T_I_Cs_L(Cur_Cs).Cs_MinNb & " / " & T_I_Cs_L(Cur_Cs).Cs_Nb
-                .Rows(Rp).Cells(4).Value = T_I_Cs_L(Cur_Cs).Cs_PcCs & " %"
-
+                R.CreateCells(DataGrid_1)
             Else
                 R = DirectCast(.Rows(0).Clone, DataGridViewRow)
-                R.Cells(0).Value = Cur_Cs
-                R.Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
-                R.Cells(2).Value = T_I_Cs_L(Cur_Cs).Cs_Nb & " / " & UNb
-                R.Cells(3).Value = T_I_Cs_L(Cur_Cs).Cs_MinNb & " / " & T_I_Cs_L(Cur_Cs).Cs_Nb
-                R.Cells(4).Value = T_I_Cs_L(Cur_Cs).Cs_PcCs & " %"
-
-                .Rows.Add(R)
             End If
+            R.Cells(0).Value = Cur_Cs
+            R.Cells(1).Value = T_I_Cs_L(Cur_Cs).CS_Name
+            R.Cells(2).Value = T_I_Cs_L(Cur_Cs).Cs_Nb & " / " & UNb
+            R.Cells(3).Value = T_I_Cs_L(Cur_Cs).Cs_MinNb & " / " & T_I_Cs_L(Cur_Cs).Cs_Nb
+            R.Cells(4).Value = T_I_Cs_L(Cur_Cs).Cs_PcCs & " %"
+            .Rows.Add(R)
         End With
         Cs_Param()
         T_Cs_Sel(Cur_Cs) = True

@@ -113,25 +113,18 @@ Partial Friend Class SNP_SpecAll_Concat
 
         With DataGrid_1
 
+            ' The row gets its values before it is added, since adding the first row enters it.
             If .RowCount = 0 Then
                 R = New DataGridViewRow
-                R.CreateCells(DataGrid_1, Cur_Cs)
-                .Rows.Add(R)
-                Dim NRow As Single = 0
-                ' Column 0 stores the slot number, which Cs_Suppr reads back to find the entry.
-                .Rows(NRow).Cells(0).Value = Cur_Cs
-                .Rows(NRow).Cells(1).Value = VGroup(Cur_Cs).Fich
-                .Rows(NRow).Cells(2).Value = VGroup(Cur_Cs).GRs(VGroup(Cur_Cs).NG)
-
+                R.CreateCells(DataGrid_1)
             Else
                 R = .Rows(0).Clone
-
-                R.Cells(0).Value = Cur_Cs
-                R.Cells(1).Value = VGroup(Cur_Cs).Fich
-                R.Cells(2).Value = VGroup(Cur_Cs).GRs(VGroup(Cur_Cs).NG)
-
-                .Rows.Add(R)
             End If
+            ' Column 0 stores the slot number, which Cs_Suppr and RowEnter read back to find the entry.
+            R.Cells(0).Value = Cur_Cs
+            R.Cells(1).Value = VGroup(Cur_Cs).Fich
+            R.Cells(2).Value = VGroup(Cur_Cs).GRs(VGroup(Cur_Cs).NG)
+            .Rows.Add(R)
         End With
 
 
