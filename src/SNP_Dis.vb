@@ -363,10 +363,12 @@ L1:
         While Not EOF(FA)
             Ligne = LineInput(FA)
             NL += 1
-            ' Only a record starting with CHR sets Crit back to True. The checks below can only
-            ' clear it, so other records keep the value left by the previous record.
+            ' Crit is set for each record: True only for a record starting with CHR. The checks
+            ' below can only clear it.
             If UCase(Strings.Left(Ligne, 3)) = "CHR" Then
                 Crit = True
+            Else
+                Crit = False
             End If
             ' Records whose line starts with CHLORO, MITO or CHRUN_RANDOM are dropped before
             ' parsing, so they neither count nor start a new chromosome.
@@ -497,7 +499,8 @@ L1:
                                 ' Sample columns follow the nine fixed VCF columns, so VCF
                                 ' accession Nai sits in field Nai+8.
                                 VS = Split(V1(Nai + 8), ":", , CompareMethod.Text)
-                                VS2(NA) = VS(ACh)
+                                ' A phased call is read as unphased: 0|1 as 0/1.
+                                VS2(NA) = Replace(VS(ACh), "|", "/")
                             End If
                         Next Nai
                         For Nai = 2 To NInd_Sel

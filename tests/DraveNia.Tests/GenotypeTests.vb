@@ -108,6 +108,15 @@ Public Class GenotypeTests
                 ' With one chromosome its own files are written too.
                 Assert.Equal(d, Matrix(Path.Combine(u.Dir, "gt-chr01.dis")))
                 Assert.Equal({"@DARwin 5.0 - DON", "3" & vbTab & "1", "N° VCF" & vbTab & "Code VCF", "1" & vbTab & "S1"}, File.ReadAllLines(Path.Combine(u.Dir, "gt.don")).Take(4))
+                ' Whole file only: a phased site is read as unphased; a scaffold record after chr01 is left out.
+                u.Click(sd.Input_File, u.Write("gt2.vcf", GtVcf, Tabs("chr01", "500", ".", "A", "G", "50", "PASS", ".", "AD:GT", "9,0:0|0", "5,5:0|1", "0,9:1|1"),
+                                               Tabs("scaffold_1", "100", ".", "A", "G", "50", "PASS", ".", "AD:GT", "9,0:0/0", "0,9:1/1", "9,0:0/0")))
+                u.Click(sd.PLC_File, Path.Combine(u.Dir, "gt.plc"))
+                u.Click(sd.FichID, Path.Combine(u.Dir, "gt2.don"))
+                u.Click(sd.Output_File, Path.Combine(u.Dir, "gt2.dis"))
+                sd.GD_Only.Checked = True
+                u.Click(sd.Run_Procs)
+                Assert.Equal({1 / 4, 4.5 / 5, 3 / 4}, Matrix(Path.Combine(u.Dir, "gt2.dis")), New RoundedEquality())
             End Sub)
     End Sub
 
