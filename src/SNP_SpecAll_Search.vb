@@ -469,6 +469,8 @@ Sortie:
             ' this line.
             If UCase(Strings.Left(Chaine, 3)) = "CHR" Then
                 Pl_Ok = True
+            Else
+                Pl_Ok = False
             End If
 
             If UCase(Strings.Left(Chaine, 6)) = "CHLORO" Then
@@ -619,7 +621,8 @@ Sortie:
                             ' This gives the allele count for single-character alleles separated
                             ' by "/". For example, "0/0" has 2 alleles and "1/1/1/1" has 4.
                             NC(C1) = (Len(Gen(C1)) + 1) / 2
-                            Ch3 = Split(Gen(C1), "/")
+                            ' A phased genotype is split as unphased: 0|0 as 0/0.
+                            Ch3 = Split(Replace(Gen(C1), "|", "/"), "/")
 
                             ' Comparing neighbouring alleles is enough for homozygosity: if every
                             ' adjacent pair is equal, all alleles are equal.
