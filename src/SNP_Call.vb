@@ -643,10 +643,9 @@ L1:
         Do While Not EOF(Num_Fich)
             Line = LineInput(Num_Fich)
             SNP_C += 1
-            ' PlCPos is set here only for records starting with "CHR" (case ignored); any other
-            ' record keeps the value left by the previous one. chrUn_random also starts with CHR,
-            ' so the tests below must stay after this one.
-            If UCase(Strings.Left(Line, 3)) = "CHR" Then PlCPos = True
+            ' PlCPos is set here for each record: True only for records starting with "CHR" (case
+            ' ignored). chrUn_random also starts with CHR, so the tests below must stay after this one.
+            PlCPos = (UCase(Strings.Left(Line, 3)) = "CHR")
             ' Chloroplast, mitochondrial and chrUn_random records are counted in SNP_W and never
             ' written, as the form's warning says. They also skip the progress update.
             If UCase(Strings.Left(Line, 6)) = "CHLORO" Then
@@ -890,11 +889,12 @@ L1:
                                             ADP(0, ADPos + 1) += 1
                                         Next ADPos
                                         ADP_W(NAC, 1) = Ord_Al(0)
-                                        ADP_W(NAC, 2) = Ord_Al(1)
+                                        ' A single AD value (no ALT) has no second allele.
+                                        If NbP > 1 Then ADP_W(NAC, 2) = Ord_Al(1)
                                         ' AD_TF is in VCF allele order, so NAl_R columns follow
                                         ' allele indexes while ADP columns follow depth rank.
                                         For ADPos = 1 To Q
-                                            If AD_TF(CInt(ADPos - 1)) > 0 Then NAl_R(NAC, ADPos) += 1
+                                            If ADPos <= AD_TF.Length AndAlso AD_TF(CInt(ADPos - 1)) > 0 Then NAl_R(NAC, ADPos) += 1
                                         Next ADPos
                                     End If
                                 End If
@@ -917,7 +917,7 @@ L_N:
                         If Ni_MAll > 1 Then
                             For ADPos = 1 To Q
                                 If NAl_R(0, ADPos) < Ni_MAll Then
-                                    For NAC = 1 To NInd_Sel
+                                    For NAC = 1 To Déclarations.UNb
                                         NAl_R(0, ADPos) -= NAl_R(NAC, ADPos)
                                         NAl_R(NAC, ADPos) = 0
                                     Next NAC

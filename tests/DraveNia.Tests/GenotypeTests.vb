@@ -50,9 +50,10 @@ Public Class GenotypeTests
         Ui.Run(
             Sub(u)
                 Dim plc = MakePlc(u)
-                ' The same reads without GT: FORMAT "AD:GQ", and "DP:AD" (AD last) at chr02:400.
+                ' The same reads without GT: FORMAT "AD:GQ", and "DP:AD" (AD last) at chr02:400; then a scaffold record.
                 Dim ad = u.Write("ad.vcf", File.ReadAllLines(Path.Combine(u.Dir, "run.vcf")).Select(
-                    Function(l) If(l.StartsWith("#"), l, String.Join(vbTab, l.Split(CChar(vbTab)).Select(Function(c, i) If(i < 8, c, c.Substring(c.IndexOf(":") + 1)))))).ToArray())
+                    Function(l) If(l.StartsWith("#"), l, String.Join(vbTab, l.Split(CChar(vbTab)).Select(Function(c, i) If(i < 8, c, c.Substring(c.IndexOf(":") + 1)))))).Concat(
+                    {Tabs("scaffold_1", "100", ".", "C", "T", "50", "PASS", "QD=20", "AD", "10,10", "20,0", "0,20", "10,10")}).ToArray())
                 u.Open(u.Main.SNPCalling, ad)
                 Dim sc = u.Forms.SNP_Call
                 ' A VCF given for the plc is refused with its own warning.
@@ -70,9 +71,17 @@ Public Class GenotypeTests
                 Assert.Equal("0/1", cell("chr01", "1000", 1))
                 ' AD last in FORMAT is read too.
                 Assert.Equal({"0/1", "0/0", "0/1"}, {1, 2, 3}.Select(Function(a) cell("chr02", "400", a)))
+                ' The scaffold record is written without calls.
+                Assert.Equal({".", ".", ".", "."}, {1, 2, 3, 4}.Select(Function(a) cell("scaffold_1", "100", a)))
                 ' A second run describes itself once.
                 u.Click(sc.Run_Procs)
                 Assert.Single(File.ReadAllLines(gt), Function(l) l.StartsWith("## SNP calling on file:"))
+                ' Without any ploidy change, the site without ALT is called too.
+                u.Click(sc.Input_File, u.Write("gt.vcf", GtVcf, Tabs("chr01", "500", ".", "A", ".", "50", "PASS", ".", "AD:GT", "20:./.", "20:./.", "20:./.")))
+                u.Click(sc.PLC_File, u.Write("gt_P01.plc", GtPlc))
+                u.Click(sc.Output_File, Path.Combine(u.Dir, "gt-call.vcf"))
+                u.Click(sc.Run_Procs)
+                Assert.StartsWith(Tabs("chr01", "500", ".", "A", ".", "50", "PASS", ".", "AD:GT", "20:0/0"), File.ReadAllLines(Path.Combine(u.Dir, "gt-call.vcf")).Last())
             End Sub)
     End Sub
 
