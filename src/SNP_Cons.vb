@@ -414,11 +414,13 @@ FinRd:
         Do While Not EOF(NF2)
             mess = LineInput(NF2)
             Nl += 1
-            ' Ok_Chr is set True only by a line whose CHROM starts with CHR (any case). Any other
-            ' line keeps the value left by the line before. Lines starting with CHLORO, MITO or
-            ' CHRUN_RANDOM are left out of the output file altogether.
+            ' Ok_Chr is set for each line: True only for a line whose CHROM starts with CHR (any
+            ' case). Lines starting with CHLORO, MITO or CHRUN_RANDOM are left out of the output
+            ' file altogether.
             If UCase(Strings.Left(mess, 3)) = "CHR" Then
                 Ok_Chr = True
+            Else
+                Ok_Chr = False
             End If
             If UCase(Strings.Left(mess, 6)) = "CHLORO" Then
                 Ok_Chr = False

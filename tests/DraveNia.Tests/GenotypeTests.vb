@@ -143,8 +143,8 @@ Public Class GenotypeTests
     Sub ConsensusAddsOneColumnPerConsensusGroup()
         Ui.Run(
             Sub(u)
-                ' chr01:500 has no GT.
-                u.Open(u.Main.Acc_Consnensus, u.Write("gt.vcf", GtVcf, Tabs("chr01", "500", ".", "A", "G", "50", "PASS", ".", "AD", "9,0", "9,0", "0,9")))
+                ' A scaffold record, then chr01:500 without GT.
+                u.Open(u.Main.Acc_Consnensus, u.Write("gt.vcf", GtVcf, Tabs("scaffold_1", "100", ".", "A", "G", "50", "PASS", ".", "GT", "0/0", "0/0", "0/0"), Tabs("chr01", "500", ".", "A", "G", "50", "PASS", ".", "AD", "9,0", "9,0", "0,9")))
                 Dim cs = u.Forms.SNP_Cons
                 u.Click(cs.PLC_File, u.Write("gt.plc", GtPlc))
                 cs.Cs_Ajout.PerformClick()
@@ -163,8 +163,8 @@ Public Class GenotypeTests
                 u.Click(cs.Output_File, Path.Combine(u.Dir, "gt-CS-.vcf"))
                 u.Click(cs.Run_Procs)
                 Dim lines = File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")).SkipWhile(Function(l) l.StartsWith("##")).Select(Function(l) l.Split(CChar(vbTab)).Last())
-                ' S1 and S2: the first genotype on a tie, the one present where S2 is missing, none without GT.
-                Assert.Equal({"CS_12", "0/0", "0/0", "0/1", "1/1", "."}, lines)
+                ' S1 and S2: the first genotype on a tie, the one present where S2 is missing, none on the scaffold or without GT.
+                Assert.Equal({"CS_12", "0/0", "0/0", "0/1", "1/1", ".", "."}, lines)
                 ' A second run writes the VCF and its summary again, each into its own file, with one description.
                 u.Click(cs.Run_Procs)
                 Assert.Single(File.ReadAllLines(Path.Combine(u.Dir, "gt-CS-.vcf")), Function(l) l.StartsWith("## Accession consensus name"))
