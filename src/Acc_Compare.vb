@@ -244,9 +244,9 @@ Friend Class Acc_Compare
             ' NL counts every data record, including skipped ones; NLV counts only the records
             ' that were compared.
             NL += 1
-            ' FlagIna keeps its value from the previous record unless a test here changes it, and
-            ' only the CHR prefix sets it. Under Option Compare Text these tests ignore case.
-            If UCase(VB.Left(Titre, 3)) = "CHR" Then FlagIna = True
+            ' FlagIna is set for each record: True only with the CHR prefix. Under Option Compare
+            ' Text these tests ignore case.
+            FlagIna = (UCase(VB.Left(Titre, 3)) = "CHR")
 
             If UCase(VB.Left(Titre, 6)) = "CHLORO" Then FlagIna = False : GoTo Fin_Boucle
             If UCase(VB.Left(Titre, 4)) = "MITO" Then FlagIna = False : GoTo Fin_Boucle
@@ -524,7 +524,13 @@ Fin_Boucle:
         Fich3 = Mid(Fich1, 1, InStr(Fich1, ".") - 1) & "-GT"
         Sel_ACC.Enabled = True
 
+        ' The pairs of the previous file are dropped with their rows.
         ReDim List_C(2, 0)
+        N_Cp = 0
+        DataGrid_1.Rows.Clear()
+        Cs_Edit.Enabled = False
+        Cs_Suppr.Enabled = False
+        GB_Run.Enabled = False
 
     End Sub
     Private Sub Output_File_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Output_File.Click

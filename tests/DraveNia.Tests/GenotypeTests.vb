@@ -201,6 +201,15 @@ Public Class GenotypeTests
                 u.Click(ac.Run_Procs)
                 ' S1/S2: 0/0-0/1 partial, 0/0-0/0 and 1/1-1/1 identical, S2 missing once.
                 Assert.Equal(Tabs("S1", "1", "S2", "2", "0", "0", "1", "2", "1", "0", "0"), File.ReadAllLines(Path.Combine(u.Dir, "gt-AccPairs.txt")).Last())
+                ' Another file drops the pairs; its scaffold record is not compared.
+                u.Click(ac.Input_File, u.Write("gt2.vcf", GtVcf, Tabs("scaffold_1", "100", ".", "A", "G", "50", "PASS", ".", "GT", "0/0", "1/1", "0/0")))
+                Assert.Equal(0, ac.DataGrid_1.RowCount)
+                ac.Cs_Ajout.PerformClick()
+                u.Pump(100)
+                u.Choose("S1", "S2")
+                u.Click(ac.Output_File, Path.Combine(u.Dir, "gt2-AccPairs.txt"))
+                u.Click(ac.Run_Procs)
+                Assert.Equal(Tabs("S1", "1", "S2", "2", "0", "0", "1", "2", "1", "0", "0"), File.ReadAllLines(Path.Combine(u.Dir, "gt2-AccPairs.txt")).Last())
             End Sub)
     End Sub
 
