@@ -217,10 +217,19 @@ Partial Friend Class SNP_SpecAll_Concat
         Suite = True
 
 
-        ' Each unselected slot is overwritten by shifting later entries down one place, and the
-        ' arrays are then trimmed to N_Cs entries.
+        ' Each unselected slot is overwritten by shifting later entries down one place, from the
+        ' last slot down so the flags still match, and the arrays are then trimmed to N_Cs
+        ' entries. Each row first takes the slot number its entry will have.
         If N_Cs <> N_CsT Then
-            For I = 1 To N_CsT
+            For Each Row As DataGridViewRow In DataGrid_1.Rows
+                K = 0
+                For J = 1 To Row.Cells(0).Value
+                    If VGroup_Sel(J) Then K += 1
+                Next
+                Row.Cells(0).Value = K
+            Next
+            If DataGrid_1.CurrentRow IsNot Nothing Then Cur_Cs = DataGrid_1.CurrentRow.Cells(0).Value
+            For I = N_CsT To 1 Step -1
                 If Not VGroup_Sel(I) Then
                     For J = I To N_CsT - 1
                         VGroup(J) = VGroup(J + 1)
@@ -230,6 +239,10 @@ Partial Friend Class SNP_SpecAll_Concat
             Next
 
             ReDim Preserve VGroup(N_Cs)
+            ReDim VGroup_Sel(N_Cs)
+            For I = 1 To N_Cs
+                VGroup_Sel(I) = True
+            Next
             N_CsT = N_Cs
         End If
 
@@ -328,7 +341,8 @@ Partial Friend Class SNP_SpecAll_Concat
 
 
                 NChr = 0
-                NbChr = 0
+                ' Entries made by the files before are kept.
+                NbChr = UBound(ChrTot)
                 Cur_Chr = ""
 
                 While Not EOF(OF2)
@@ -340,16 +354,19 @@ Partial Friend Class SNP_SpecAll_Concat
                     S = Split(St, vbTab)
                     'Position du Chromosome à mettre à jour
                     N_Chr = S(0)
-                    ' A new entry starts whenever the chromosome name changes from the previous
-                    ' line. Only the first file creates entries; later files append to the entry
-                    ' with the same run number, not the same name, so every file must list its
-                    ' chromosome blocks in the same order as the first.
+                    ' Whenever the chromosome name changes from the previous line, the entry of
+                    ' that name is looked up, and a new entry is made for a name not met yet, so
+                    ' files may list different chromosomes in any order.
                     If N_Chr <> Cur_Chr Then
-                        NbChr = NbChr + 1
-                        NChr = NbChr
                         Cur_Chr = N_Chr
+                        NChr = 0
+                        For K = 1 To NbChr
+                            If ChrTot(K).Chrom = Cur_Chr Then NChr = K
+                        Next
 
-                        If NI = 1 Then
+                        If NChr = 0 Then
+                            NbChr = NbChr + 1
+                            NChr = NbChr
                             ReDim Preserve ChrTot(NbChr)
                             With ChrTot(NbChr)
                                 .Chrom = Cur_Chr
@@ -360,7 +377,7 @@ Partial Friend Class SNP_SpecAll_Concat
 
                     End If
 
-                    With ChrTot(NbChr)
+                    With ChrTot(NChr)
                         L = UBound(.Pos) + 1
 
                         ReDim Preserve .Pos(L)
