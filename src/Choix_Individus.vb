@@ -355,7 +355,8 @@ Partial Class Choix_Individus
         End If
 
 
-        ' S is sized only in Load, so T_I.Ni must not exceed the value it had then.
+        ' S is sized again here, since the unit table may have grown since Load.
+        ReDim S(T_I.Ni)
         For I = 1 To T_I.Ni
             S(I) = T_I.Ind2(I)
         Next

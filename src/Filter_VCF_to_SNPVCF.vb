@@ -414,6 +414,8 @@ Friend Class Filter_VCF_to_SNPVCF
                         For i = 1 To UNb
                             If T_I_Sin.Ind2(i) = 1 Then
                                 ColG = Split(Fields(i + 8), ":")
+                                ' A bare "./." without AD is not counted as present.
+                                If ColAD > UBound(ColG) Then GoTo AccessionSuivante_1
                                 Values = Split(ColG(ColAD), ",")
                                 ' test existence
                                 If Values(0) = "." Then GoTo AccessionSuivante_1
@@ -525,6 +527,8 @@ AccessionSuivante_1:
                         '   Recuperer l'allèle référence de chaque individu et les variants
                         For j = 1 To NInd_Sel
                             ColG = Split(Col(j + 8), ":")
+                            ' A bare "./." has no AD subfield: it is written as a missing AD ".".
+                            If ColAD > UBound(ColG) Then ReDim Preserve ColG(ColAD) : ColG(ColAD) = "."
                             Values = Split(ColG(ColAD), ",")
                             ' Re-dimensioned per sample so counts from the previous sample do not
                             ' carry over.
@@ -1060,9 +1064,12 @@ AccessionSuivante:
                                     Staralel = i
                                     For k = 1 To NInd_Sel
                                         FilAllel = Split(Col(k + 8), ":")
+                                        ' A bare "./." without AD, or an AD without the star's
+                                        ' count, has nothing to remove.
+                                        If ColAD > UBound(FilAllel) Then Continue For
                                         FilA = Split(FilAllel(ColAD), ",")
                                         ' A sample whose AD is "." is already missing.
-                                        If FilA(0) = "." Then Continue For
+                                        If FilA(0) = "." Or Staralel + 1 > UBound(FilA) Then Continue For
                                         ' A selected sample with reads on the star allele has its
                                         ' whole AD set to "." and so counts as missing data.
                                         ' Otherwise only the zero star count is removed. This

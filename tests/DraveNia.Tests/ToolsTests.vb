@@ -72,6 +72,7 @@ Public Class ToolsTests
         "chr01" & vbTab & "100" & vbTab & "." & vbTab & "A" & vbTab & "G" & vbTab & "50" & vbTab & "PASS" & vbTab & "NS=3;DP=30" & vbTab & "GT:AD" & vbTab & "0/1:5,5" & vbTab & "0/0:8,0" & vbTab & "1/1:0,7" & vbLf &
         "chr01" & vbTab & "200" & vbTab & "." & vbTab & "AT" & vbTab & "A" & vbTab & "50" & vbTab & "PASS" & vbTab & "NS=3;DP=30" & vbTab & "GT:AD" & vbTab & "0/1:5,5" & vbTab & "0/0:8,0" & vbTab & "1/1:0,7" & vbLf &
         "chr01" & vbTab & "300" & vbTab & "." & vbTab & "C" & vbTab & "T,*" & vbTab & "50" & vbTab & "PASS" & vbTab & "NS=3;DP=30" & vbTab & "GT:AD" & vbTab & "0/1:5,5,0" & vbTab & ".:." & vbTab & "1/1:0,7,0" & vbLf &
+        "chr01" & vbTab & "350" & vbTab & "." & vbTab & "C" & vbTab & "T,*" & vbTab & "50" & vbTab & "PASS" & vbTab & "NS=3;DP=30" & vbTab & "GT:AD" & vbTab & "0/1:5,5" & vbTab & "./." & vbTab & "1/1:0,7,0" & vbLf &
         "scaffold_3" & vbTab & "400" & vbTab & "." & vbTab & "G" & vbTab & "A" & vbTab & "50" & vbTab & "PASS" & vbTab & "NS=3;DP=30" & vbTab & "GT:AD" & vbTab & "0/1:5,5" & vbTab & "0/0:8,0" & vbTab & "1/1:0,7"
 
     <Fact>
@@ -84,10 +85,11 @@ Public Class ToolsTests
                 fl.Star_Missing.Checked = True
                 u.Click(fl.FichVCF, Path.Combine(u.Dir, "f_SNP.vcf"))
                 u.Click(fl.Lancer)
-                ' The indel at 200 is dropped, the star ALT is removed (S2, whose AD is ".", stays
-                ' missing), and scaffold_3 becomes chr03.
+                ' The indel at 200 is dropped, the star ALT is removed (S2, whose AD is "." or absent, stays
+                ' missing; an AD without the star's count is kept), and scaffold_3 becomes chr03.
                 Assert.Equal({Tabs("chr01", "100", ".", "A", "G", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "1/1:0,7"),
                               Tabs("chr01", "300", ".", "C", "T", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", ".:.", "1/1:0,7"),
+                              Tabs("chr01", "350", ".", "C", "T", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "./.", "1/1:0,7"),
                               Tabs("chr03", "400", ".", "G", "A", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "1/1:0,7")},
                              File.ReadAllLines(Path.Combine(u.Dir, "f_SNP.vcf")).Skip(2))
             End Sub)
@@ -97,8 +99,9 @@ Public Class ToolsTests
     Sub FilterExtractsTheChosenAccessionsIntoTheTsvFolder()
         Ui.Run(
             Sub(u)
-                ' At chr01:500 the chosen S3 is missing (AD ".").
-                u.Open(u.Main.FilterVCFToSNPUnits, u.Write("f.vcf", FilterVcf, Tabs("chr01", "500", ".", "A", "G", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "./.:.")))
+                ' At chr01:450 the chosen S3 is missing without AD, at chr01:500 with AD ".".
+                u.Open(u.Main.FilterVCFToSNPUnits, u.Write("f.vcf", FilterVcf, Tabs("chr01", "450", ".", "A", "G", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "./."),
+                                                          Tabs("chr01", "500", ".", "A", "G", "50", "PASS", "NS=3;DP=30", "GT:AD", "0/1:5,5", "0/0:8,0", "./.:.")))
                 Dim fl = u.Forms.Filter_VCF_to_SNPVCF
                 fl.Select_Ind.PerformClick()
                 u.Pump(200)
@@ -114,11 +117,18 @@ Public Class ToolsTests
                 Assert.Equal(Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S1-A", "S1-C", "S1-G", "S1-T", "S3", "S3-A", "S3-C", "S3-G", "S3-T"), acc(0))
                 Assert.Equal(Tabs("chr01", "100", ".", "A", "G", "50", "PASS", "NS=2;DP=17", "GT:AD", "5,5", "5", "0", "5", "0", "0,7", "0", "0", "7", "0"), acc(1))
                 Assert.Equal(Tabs("chr01", "500", ".", "A", "G", "50", "PASS", "NS=1;DP=10", "GT:AD", "5,5", "5", "0", "5", "0", ".", "0", "0", "0", "0"), acc.Last())
+                Assert.Contains(Tabs("chr01", "450", ".", "A", "G", "50", "PASS", "NS=1;DP=10", "GT:AD", "5,5", "5", "0", "5", "0", ".", "0", "0", "0", "0"), acc)
                 ' A filter run after the export writes each header line once.
                 u.Click(fl.FichTSV, Path.Combine(tsvDir, "acc.tsv"))
                 Dim snp = Path.Combine(u.Dir, fl.FichVCFname.Text)
                 u.Click(fl.Lancer)
                 Assert.Single(File.ReadAllLines(snp), Function(l) l.StartsWith("##fileformat"))
+                ' The accessions dialog opens again after VCF Stats has read a VCF of 4 accessions.
+                u.Open(u.Main.VCFStats, StatsTests.StatsVcf(u))
+                fl.Select_Ind.PerformClick()
+                u.Pump(200)
+                u.Choose("S4")
+                Assert.True(fl.Enabled)
             End Sub)
     End Sub
 
