@@ -1183,6 +1183,7 @@ VP:
                                         I_NbI(L_i) = 0
                                         I_Prf(L_i) = 0
                                         P_NItot(L_i) = 0
+                                        PR_Acc(L_i) = 0
                                     Next
                                 End If
                             Next

@@ -99,6 +99,16 @@ Public Class StatsTests
                 u.Click(u.Forms.VCF_Stats.Input_File, u.Write("miss.vcf", "##fileformat=VCFv4.2", Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S2"), site("100"), site("200")))
                 u.Click(u.Forms.VCF_Stats.Run_Procs)
                 Assert.Equal("0", Row(File.ReadAllLines(Path.Combine(u.Dir, "Stats-Window-miss-001.txt")), "1", "chr01").Last())
+                ' Local mode: S1, excluded at the tri-allelic chr01:100, is not binned there in the ploidy distribution.
+                Dim f = u.Forms.VCF_Stats
+                u.Click(f.Input_File, u.Write("tri.vcf", "##fileformat=VCFv4.2", Tabs("#CHROM", "POS", "ID", "REF", "ALT", "QUAL", "FILTER", "INFO", "FORMAT", "S1", "S2"),
+                                              Tabs("chr01", "100", ".", "A", "G,T", "50", "PASS", "QD=20", "GT:AD", "0/1:10,5,5", "0/0:20,0,0"),
+                                              Tabs("chr01", "200", ".", "A", "G", "50", "PASS", "QD=20", "GT:AD", "0/1:10,10", "0/0:20,0")))
+                f.CBox_Low_Deep.Checked = False : f.CBox_High_Deep.Checked = False
+                f.M_All_Local.Checked = True : f.RD_Stats.Checked = True : f.A_Ploidy_Distr.Checked = True
+                u.Click(f.Run_Procs)
+                ' MD 0, ED 1, NB 1: the site at 200 in the first class alone.
+                Assert.Equal({"0", "1", "1", "1", "0", "0", "0"}, Row(File.ReadAllLines(Path.Combine(u.Dir, "Stats-DistrPloidy-tri-001.txt")), "1", "chr01", "1").Skip(4).Take(7))
             End Sub)
     End Sub
 End Class
