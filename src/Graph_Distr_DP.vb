@@ -204,6 +204,8 @@ Partial Friend Class Graph_Distr_DP
         If G_Init = False Then Exit Sub
 
         Pg = 1
+        ' Act_Acc is set too, as the list may already be on the first accession and raise no event.
+        Act_Acc = 1
         Units.SelectedIndex = 0
         DrawG()
     End Sub

@@ -45,6 +45,11 @@ Public Class GraphTests
                 Dim p = Points(g.Chart1.Series("1-2"))
                 Assert.Equal(21, p.Length)
                 Assert.Equal({"0=8", "50=0"}, p.Take(2))
+                ' The third accession, then 2 a page, then 1 a page again: the first accession is shown, as the list says.
+                g.Units.SelectedIndex = 2
+                g.ACC_Page.SelectedIndex = 1
+                g.ACC_Page.SelectedIndex = 0
+                Assert.Equal({"1-1", "1-2"}, g.Chart1.Series.Select(Function(x) x.Name))
                 g.ACC_Page.SelectedIndex = 2
                 Ui.Mouse(g.Record_Graphs, MouseButtons.Right)
                 Assert.Equal(2, Directory.GetFiles(Path.Combine(u.Dir, "Stats-DistrDepth-run-001-Abs"), "*.emf").Length)
