@@ -528,6 +528,8 @@ Friend Class CHR_SpAll
         ' W_S is the step between window starts, that is W_Len reduced by the overlap percent.
         ' Example: 50 kb with 20 % overlap gives W_S = 50,000 * 80 / 100 = 40,000.
         W_S = W_Len * (100 - CInt(W_Step.Text)) / 100
+        ' A step that rounds to 0 (1 site at 50 % overlap) advances by one site.
+        If W_S < 1 Then W_S = 1
 
         Dim NPF As Integer
         ' NPF is how many following windows each site is also added to because of the overlap.
@@ -600,13 +602,13 @@ Friend Class CHR_SpAll
                 PP2 = RCh(i).W(PS - 1).PF
                 If W_KB.Checked Then
                     ' In kb mode the window count comes from the last position when that needs
-                    ' more windows than there are sites. Example: position 30,000,000 with W_Len
-                    ' 50,000 gives Ceiling(600.5) = 601, plus NPF.
-                    If PP2 / W_Len > PS Then PS = Math.Ceiling(PP2 / W_Len + 0.5)
+                    ' more windows than there are sites. Windows start every W_S. Example: position
+                    ' 30,000,000 with W_S 50,000 gives Ceiling(600.5) = 601, plus NPF.
+                    If PP2 / W_S > PS Then PS = Math.Ceiling(PP2 / W_S + 0.5)
                 Else
                     ' In SNP mode the count comes from the number of sites. Example: 1,000 sites
-                    ' with W_Len 50 give Ceiling(20.5) = 21, plus NPF.
-                    PS = Math.Ceiling(PS / W_Len + 0.5)
+                    ' with W_S 50 give Ceiling(20.5) = 21, plus NPF.
+                    PS = Math.Ceiling(PS / W_S + 0.5)
                 End If
                 PS += NPF
                 ReDim Ch(i).W(PS)
