@@ -607,6 +607,8 @@ Partial Friend Class CHR_Segment
         ' Window step in bp or in sites. Example: W_Len = 50,000 with 20 % overlap gives W_S =
         ' 40,000.
         W_S = W_Len * (100 - CInt(W_Step.Text)) / 100
+        ' A step that rounds to 0 (1 site at 50 % overlap) advances by one site.
+        If W_S < 1 Then W_S = 1
 
         ' Number of extra windows after the first that each site is also added to. Example: 50,000
         ' / 40,000 = 1.25, plus 0.49 is 1.74, which rounds to 2, minus 1 gives Spc = 1. At 0 %
@@ -730,13 +732,13 @@ Partial Friend Class CHR_Segment
             If W_KB.Checked Then
 
                 ' Allocates at least one window per site, or more when the span needs them.
-                ' Example: T = 43,270,000 and W_Len = 50,000 give 865.4 + 0.5, rounded up to 866
-                ' windows.
-                If (T / W_Len) > (K1) Then K1 = Math.Ceiling((T / W_Len) + 0.5)
+                ' Windows start every W_S. Example: T = 43,270,000 and W_S = 50,000 give 865.4 +
+                ' 0.5, rounded up to 866 windows.
+                If (T / W_S) > (K1) Then K1 = Math.Ceiling((T / W_S) + 0.5)
 
             Else
 
-                K1 = Math.Ceiling((K1 / W_Len) + 0.5)
+                K1 = Math.Ceiling((K1 / W_S) + 0.5)
 
             End If
 

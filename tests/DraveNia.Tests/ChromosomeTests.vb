@@ -147,6 +147,18 @@ Public Class ChromosomeTests
                 u.Click(r.Save, txt)
                 Assert.Contains(Tabs("Total", "0.00", "71.00", "29.00"), File.ReadAllLines(txt))
                 Assert.Empty(u.Messages)
+                ' Windows of 3 sites at 50 % overlap start every 2 sites; 1 site at 60 % overlap steps by 1;
+                ' 50 kb at 60 % overlap start every 20 kb up to the chromosome's end.
+                f.W_SNP.Checked = True
+                f.W_Size.Text = "3"
+                f.W_Step.SelectedIndex = 5
+                Dim pts = Function() f.Chart1.Series("G1-2").Points.Select(Function(x) x.XValue & "=" & Math.Round(x.YValues(0), 3).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
+                Assert.Equal({"20=1", "50=1", "70=0.75", "90=0.495"}, pts().Take(4))
+                f.W_Size.Text = "1"
+                f.W_Step.SelectedIndex = 6
+                Assert.Equal(10, pts().Length)
+                f.W_KB.Checked = True
+                Assert.EndsWith("=0.495", pts().Last())
             End Sub)
     End Sub
 End Class
