@@ -346,16 +346,16 @@ Partial Friend Class SNP_Kinship_3
                         I_p = NInd_Sel_PR * (IL_p - 1)
                         Ch_Sp1_Pa = Split(ST_Pa(IL_p), "/")
                         NVV_p = UBound(Ch_Sp1_Pa) + 1
-                        ' Only parent calls with at most two alleles are used. IL2_p runs only up
-                        ' to IL_p, so each unordered pair, a parent with itself included, is built
-                        ' once per record.
-                        If NVV_p <= 2 Then
+                        ' Only parent calls with two alleles are used. IL2_p runs only up to IL_p,
+                        ' so each unordered pair, a parent with itself included, is built once per
+                        ' record.
+                        If NVV_p = 2 Then
                             For IL2_p = 1 To IL_p
                                 J_p = NInd_Sel_PR * (IL2_p - 1)
                                 If Not ST_Pa(IL2_p) = "." Then
                                     Lign = Split(ST_Pa(IL2_p), "/")
                                     ANV_p = UBound(Lign) + 1
-                                    If ANV_p <= 2 Then
+                                    If ANV_p = 2 Then
                                         ' SNP2(1) and SNP2(2) are the triploid genotypes made of
                                         ' both alleles of parent IL_p plus allele 0 or allele 1 of
                                         ' parent IL2_p, with the added allele placed so the three
