@@ -454,7 +454,7 @@ L0:
         For i2 = 1 To IFI.Nv
             Err.Clear()
             For i1 = 1 To IFI.NiId
-                d = CDbl(Format(Tab(i2), ""))
+                d = CDbl(Format(IFI.Ident(i2, i1), ""))
                 If Err.Number <> 0 Then
                     IFI.Id_Num(i2) = False
                     Exit For
