@@ -28,6 +28,25 @@ Public Class ChromosomeTests
         Return c.ChartAreas.SelectMany(Function(a) a.AxisX.StripLines.Select(Function(s) a.Name & ":" & s.IntervalOffset.ToString(Globalization.CultureInfo.InvariantCulture))).ToArray()
     End Function
 
+    ''' <summary>
+    ''' Regroups the grouped .SpAl open in CHR_SpAll or CHR_Segment: windows of 3 sites at 50 % overlap
+    ''' start every 2 sites, 1 site at 60 % overlap steps by 1, and 50 kb at 60 % overlap start every
+    ''' 20 kb up to the chromosome's end, where X1's G1 frequency is half (as the form rounds it).
+    ''' </summary>
+    Shared Sub OverlappingWindows(f As Form, half As String)
+        Dim c = Function(n As String) f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        c("W_SNP").Checked = True
+        c("W_Size").Text = "3"
+        c("W_Step").SelectedIndex = 5
+        Dim pts = Function() CType(c("Chart1"), DataVisualization.Charting.Chart).Series("G1-2").Points.Select(Function(x) x.XValue & "=" & Math.Round(x.YValues(0), 3).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
+        Assert.Equal({"20=1", "50=1", "70=0.75", "90=" & half}, pts().Take(4))
+        c("W_Size").Text = "1"
+        c("W_Step").SelectedIndex = 6
+        Assert.Equal(10, pts().Length)
+        c("W_KB").Checked = True
+        Assert.EndsWith("=" & half, pts().Last())
+    End Sub
+
     <Fact>
     Sub SpecificAllelesRepresentationShowsGroupFrequenciesAndKeepsLimitsByChromosome()
         Ui.Run(
@@ -43,18 +62,7 @@ Public Class ChromosomeTests
                 Assert.Equal("chr01", f.Chart1.Series("G1-2").ChartArea)
                 Assert.Equal(1, g1(0).YValues(0), 3)
                 Assert.Equal(0.49, g1(9).YValues(0), 3)
-                ' Windows of 3 sites at 50 % overlap start every 2 sites; 1 site at 60 % overlap steps by 1;
-                ' 50 kb at 60 % overlap start every 20 kb up to the chromosome's end.
-                f.W_SNP.Checked = True
-                f.W_Size.Text = "3"
-                f.W_Step.SelectedIndex = 5
-                Dim pts = Function() f.Chart1.Series("G1-2").Points.Select(Function(x) x.XValue & "=" & Math.Round(x.YValues(0), 2).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
-                Assert.Equal({"20=1", "50=1", "70=0.75", "90=0.49"}, pts().Take(4))
-                f.W_Size.Text = "1"
-                f.W_Step.SelectedIndex = 6
-                Assert.Equal(10, pts().Length)
-                f.W_KB.Checked = True
-                Assert.EndsWith("=0.49", pts().Last())
+                OverlappingWindows(f, "0.49")
                 f.Chroms.SelectedIndex = 1
                 u.Pump(50)
                 Dim opt = CType(Member(f, "Limits"), CHR_SpAll_Opt)
@@ -147,18 +155,7 @@ Public Class ChromosomeTests
                 u.Click(r.Save, txt)
                 Assert.Contains(Tabs("Total", "0.00", "71.00", "29.00"), File.ReadAllLines(txt))
                 Assert.Empty(u.Messages)
-                ' Windows of 3 sites at 50 % overlap start every 2 sites; 1 site at 60 % overlap steps by 1;
-                ' 50 kb at 60 % overlap start every 20 kb up to the chromosome's end.
-                f.W_SNP.Checked = True
-                f.W_Size.Text = "3"
-                f.W_Step.SelectedIndex = 5
-                Dim pts = Function() f.Chart1.Series("G1-2").Points.Select(Function(x) x.XValue & "=" & Math.Round(x.YValues(0), 3).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
-                Assert.Equal({"20=1", "50=1", "70=0.75", "90=0.495"}, pts().Take(4))
-                f.W_Size.Text = "1"
-                f.W_Step.SelectedIndex = 6
-                Assert.Equal(10, pts().Length)
-                f.W_KB.Checked = True
-                Assert.EndsWith("=0.495", pts().Last())
+                OverlappingWindows(f, "0.495")
             End Sub)
     End Sub
 End Class
