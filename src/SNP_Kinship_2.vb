@@ -760,6 +760,7 @@ Partial Friend Class SNP_Kinship_2
         File_VCF.Text = "No selected file..."
         Out_Dir.Text = "No selected directory..."
         Out_File.Text = "No selected file..."
+        FichIdent.Text = "No selected file..."
         ' Desactivation des boutons dépendants
         Sel_ACC.Enabled = False
         Identif.Enabled = False

@@ -765,6 +765,7 @@ Suite:
         File_VCF.Text = "No selected file..."
         Out_Dir.Text = "No selected directory..."
         Out_File.Text = "No selected file..."
+        FichIdent.Text = "No selected file..."
         Sel_ACC.Enabled = False
         Identif.Enabled = False
         GB_Run.Enabled = False
