@@ -90,6 +90,7 @@ Partial Friend Class SNP_Dis
 
         NF = FreeFile()
         FileOpen(NF, Repert2 & "\" & Fich2, OpenMode.Input)
+        ReDim Exc_Acc(0)
         Retour = 1
 
         Di = True

@@ -65,6 +65,7 @@ Friend Class SNP_SpecAll_Search
         ' The file is read as a header block of "##" lines followed by tab-separated data rows.
         FileOpen(NF, Repert2 & "\" & Fich2, OpenMode.Input)
 
+        ReDim Exc_Acc(0)
         Retour = 1
         Di = True
         '...................................................
@@ -548,8 +549,9 @@ Sortie:
                             For C2 = 1 To .Nb
                                 Gen(C1) = Base_Dip(.Sel(C2))
 
-                                ' A missing call "." does not count toward the group's valid data.
-                                If Gen(C1) <> "." Then
+                                ' A call with a missing allele ("." or "./.") does not count toward
+                                ' the group's valid data.
+                                If InStr(Gen(C1), ".") = 0 Then
 
                                     NbBase(C1) += 1         ' Taille du groupe
                                     Cod = -1

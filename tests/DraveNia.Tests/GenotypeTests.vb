@@ -96,6 +96,13 @@ Public Class GenotypeTests
         "## Ploidy configuration description:" & vbLf & "CHR" & vbTab & "1" & vbTab & "chr01" & vbTab & "0" & vbTab & "1000" & vbLf &
         "Acc" & vbTab & "1" & vbTab & "S1" & vbTab & "2" & vbLf & "Acc" & vbTab & "2" & vbTab & "S2" & vbTab & "2" & vbLf & "Acc" & vbTab & "3" & vbTab & "S3" & vbTab & "2"
 
+    ''' <summary>Writes a plc that keeps the accessions named after the excluded one, diploid on chr01.</summary>
+    Friend Shared Function ExcludingPlc(u As Ui, name As String, excluded As String, ParamArray kept As String()) As String
+        Return u.Write(name, {"## d", "## Ploidy configuration file for SNP calling", "## - Accessions:", "## " & vbTab & kept.Length & " accessions kept on " & kept.Length + 1,
+                              "## " & vbTab & "List of excluded accessions:", "## " & vbTab & excluded, "## Ploidy configuration description:", Tabs("CHR", "1", "chr01", "0", "1000")}.Concat(
+                              kept.Select(Function(a, i) Tabs("Acc", CStr(i + 1), a, "2"))).ToArray())
+    End Function
+
     Shared Function Matrix(file As String) As Double()
         Return IO.File.ReadAllLines(file).Skip(3).TakeWhile(Function(l) Not l.StartsWith("#")).SelectMany(Function(l) l.Split(CChar(vbTab)).Skip(1)).Where(Function(v) v <> "").Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)).ToArray()
     End Function
@@ -106,6 +113,8 @@ Public Class GenotypeTests
             Sub(u)
                 u.Open(u.Main.SNP_Dissim, u.Write("gt.vcf", GtVcf))
                 Dim sd = u.Forms.SNP_Dis
+                ' A plc that excludes S3, then one that keeps all: S3 is in the matrix.
+                u.Click(sd.PLC_File, ExcludingPlc(u, "gt_x.plc", "S3", "S1", "S2"))
                 u.Click(sd.PLC_File, u.Write("gt.plc", GtPlc))
                 u.Click(sd.FichID, Path.Combine(u.Dir, "gt.don"))
                 u.Click(sd.Output_File, Path.Combine(u.Dir, "gt.dis"))
