@@ -785,6 +785,7 @@ L1:
                                         i += 1
                                     Next MyIt
                                 End With
+                                On Error GoTo 0
                                 ICr_W = 1
                             Else
                                 ICr_W = -1

@@ -82,6 +82,11 @@ Public Class GenotypeTests
                 u.Click(sc.Output_File, Path.Combine(u.Dir, "gt-call.vcf"))
                 u.Click(sc.Run_Procs)
                 Assert.StartsWith(Tabs("chr01", "500", ".", "A", ".", "50", "PASS", ".", "AD:GT", "20:0/0"), File.ReadAllLines(Path.Combine(u.Dir, "gt-call.vcf")).Last())
+                ' With a ploidy change too, a record cut short stops the run with its error instead of being called.
+                u.Click(sc.Input_File, u.Write("cut.vcf", File.ReadAllLines(ad).Concat({Tabs("chr02", "900", ".", "C", "T", "50", "PASS", "QD=20", "AD", "10,10", "20,0")}).ToArray()))
+                u.Click(sc.PLC_File, plc)
+                u.Click(sc.Output_File, Path.Combine(u.Dir, "cut-call.vcf"))
+                Assert.Throws(Of IndexOutOfRangeException)(Sub() sc.Run_Procs.PerformClick())
             End Sub)
     End Sub
 
