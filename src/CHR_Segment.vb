@@ -666,7 +666,7 @@ Partial Friend Class CHR_Segment
 
                 With Ch(I)
 
-                    Mx_DN = 0
+                    If I = 1 Then Mx_DN = 0
 
                     For J = 1 To K1
 
@@ -819,7 +819,7 @@ Partial Friend Class CHR_Segment
                 Else '---------------------------------------------------------------------> N Pos -> 1 Win
 
                     ' In site-count mode a window's bounds follow the sites it receives: PF moves
-                    ' to each new site, and PD is set when the window opens.
+                    ' to each new site, and PD and PF are set when the window opens.
                     Ch(I).W(I_FI).PF = B2
 
                     If Di > Ch(I).W(I_FI).NF Then
@@ -827,6 +827,7 @@ Partial Friend Class CHR_Segment
                         I_FI += 1
 
                         Ch(I).W(I_FI).PD = B2
+                        Ch(I).W(I_FI).PF = B2
 
                     End If
 
@@ -881,21 +882,21 @@ Partial Friend Class CHR_Segment
 
             With Ch(I)
 
+                ' Drops the windows past the last one any site reached.
                 If W_KB.Checked Then
 
-                    ' Drops the windows past the last one any site reached.
                     ReDim Preserve .W(I_DI)
 
                 Else
 
-                    ReDim Preserve .W(I_FI + Spc)
+                    ReDim Preserve .W(I_FI)
 
                 End If
 
             End With
 
 
-            Mx_DN = 0
+            If I = 1 Then Mx_DN = 0
 
             For J = 1 To UBound(Ch(I).W)
 
@@ -2583,7 +2584,7 @@ L1:
 	
 	Private Sub CHR_Segment_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 		
-		Limits.Close()
+		If Not IsNothing(Limits) Then Limits.Close()
 		
 	End Sub
 	

@@ -567,7 +567,7 @@ Friend Class CHR_SpAll
                     End With
                 Next
                 With Ch(i)
-                    Mx_DN = 0
+                    If i = 1 Then Mx_DN = 0
                     For j = 1 To PS
                         With .W(j)
                             For k = 1 To UNb
@@ -665,6 +665,7 @@ Friend Class CHR_SpAll
                         If PP3 > Ch(i).W(M).NF Then
                             M += 1
                             Ch(i).W(M).PD = PP2
+                            Ch(i).W(M).PF = PP2
                         End If
                     End If
 
@@ -695,19 +696,18 @@ Friend Class CHR_SpAll
                     Next
                 Next
 
+                ' Windows past the last one reached are dropped, so UBound(Ch(i).W) is the
+                ' number of windows drawn.
                 If W_KB.Checked = True Then
-                    ' Windows past the last one reached are dropped, so UBound(Ch(i).W) is the
-                    ' number of windows drawn.
                     ReDim Preserve Ch(i).W(L)
                 Else
-                    ReDim Preserve Ch(i).W(M + NPF)
+                    ReDim Preserve Ch(i).W(M)
                 End If
 
                 With Ch(i)
-                    ' Mx_DN is reset for each chromosome, so after the loop it holds the largest N
-                    ' of the last chromosome only. DrawG uses it as the right-axis maximum for
-                    ' every chromosome.
-                    Mx_DN = 0
+                    ' Mx_DN is reset on the first chromosome, so after the loop it holds the largest N
+                    ' of all chromosomes. DrawG uses it as the right-axis maximum for every chromosome.
+                    If i = 1 Then Mx_DN = 0
                     For j = 1 To UBound(Ch(i).W)
                         With .W(j)
                             For k = 1 To UNb

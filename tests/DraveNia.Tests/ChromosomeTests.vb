@@ -30,8 +30,9 @@ Public Class ChromosomeTests
 
     ''' <summary>
     ''' Regroups the grouped .SpAl open in CHR_SpAll or CHR_Segment: windows of 3 sites at 50 % overlap
-    ''' start every 2 sites, 1 site at 60 % overlap steps by 1, and 50 kb at 60 % overlap start every
-    ''' 20 kb up to the chromosome's end, where X1's G1 frequency is half (as the form rounds it).
+    ''' start every 2 sites up to the last site, 1 site at 60 % overlap steps by 1, and 50 kb at 60 %
+    ''' overlap start every 20 kb up to the chromosome's end, where X1's G1 frequency is half (as the
+    ''' form rounds it).
     ''' </summary>
     Shared Sub OverlappingWindows(f As Form, half As String)
         Dim c = Function(n As String) f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
@@ -39,12 +40,28 @@ Public Class ChromosomeTests
         c("W_Size").Text = "3"
         c("W_Step").SelectedIndex = 5
         Dim pts = Function() CType(c("Chart1"), DataVisualization.Charting.Chart).Series("G1-2").Points.Select(Function(x) x.XValue & "=" & Math.Round(x.YValues(0), 3).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray()
-        Assert.Equal({"20=1", "50=1", "70=0.75", "90=" & half}, pts().Take(4))
+        Assert.Equal({"20=1", "50=1", "70=0.75", "90=" & half, "100=" & half}, pts())
         c("W_Size").Text = "1"
         c("W_Step").SelectedIndex = 6
         Assert.Equal(10, pts().Length)
         c("W_KB").Checked = True
         Assert.EndsWith("=" & half, pts().Last())
+    End Sub
+
+    ''' <summary>
+    ''' Reads a grouped .SpAl in CHR_SpAll or CHR_Segment and shows its data numbers in windows of 2 sites:
+    ''' chr02, read first, has 2 sites in its window and chr01 one, and the right axis of each reaches 2.
+    ''' </summary>
+    Friend Shared Sub DataNumbers(u As Ui, f As Form)
+        Dim c = Function(n As String) f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        u.Click(c("Input_File"), u.Write("dn.SpAl", "## x", Tabs("#CHROM", "POS", "REF", "ALT", "SP-All_G1(-1-)", "SP-All_G2(-2-)", "X1"),
+                                         Tabs("chr02", "100000", "A", "G", "0/0", "1/1", "0-2-0"), Tabs("chr02", "200000", "A", "G", "0/0", "1/1", "0-2-0"),
+                                         Tabs("chr01", "100000", "A", "G", "0/0", "1/1", "0-2-0")))
+        c("DN").Checked = True
+        c("W_SNP").Checked = True
+        c("W_Size").Text = "2"
+        c("W_Step").SelectedIndex = 1
+        Assert.Equal(2, CType(c("Chart1"), DataVisualization.Charting.Chart).ChartAreas("chr01").AxisY2.Maximum)
     End Sub
 
     <Fact>
@@ -100,7 +117,7 @@ Public Class ChromosomeTests
                 ' After a grouped file viewed with its data numbers: one value a site, no data number.
                 u.Open(u.Main.Chromosome_Painting, GroupedSpAl(u))
                 Dim f = u.Forms.CHR_SpAll
-                f.DN.Checked = True
+                DataNumbers(u, f)
                 u.Click(f.Input_File, spal)
                 Assert.False(f.DN.Checked)
                 Assert.Contains("Window size = 1 SNP", f.Chart1.Titles.Select(Function(t) t.Text))
@@ -116,6 +133,9 @@ Public Class ChromosomeTests
         Ui.Run(
             Sub(u)
                 Dim lim = u.Write("pop.Limits", "#TELLAVEL-Div-LimitsFile", "2" & vbTab & "2", Tabs("chr02", "100", "0"), Tabs("chr01", "100", "0", "55"))
+                ' Closed after its first file dialog is cancelled.
+                u.Open(u.Main.Chromosome_Segmentation)
+                u.Forms.CHR_Segment.Close()
                 ' A .plc and a VCF are refused with the format message.
                 u.Open(u.Main.Chromosome_Segmentation, Plc(u))
                 Dim f = u.Forms.CHR_Segment
@@ -156,6 +176,7 @@ Public Class ChromosomeTests
                 Assert.Contains(Tabs("Total", "0.00", "71.00", "29.00"), File.ReadAllLines(txt))
                 Assert.Empty(u.Messages)
                 OverlappingWindows(f, "0.495")
+                DataNumbers(u, f)
             End Sub)
     End Sub
 End Class
