@@ -316,6 +316,7 @@ Friend Class Filter_VCF_to_SNPVCF
             FileOpen(2, Repert3 & "\ACC-" & Fich3, OpenMode.Output)
             Sauts1 = 0
             Sauts2 = 0
+            Suite = False
             ' réécriture du fichier en ayant éliminer les erreurs et certains accesions
             Do Until EOF(1)
                 Lig = LineInput(1)

@@ -981,10 +981,10 @@ Friend Class VCF_Merge
                                 Next Jc
                             Else
                                 ' Each genotype index is mapped through New_AdId. An index above
-                                ' the highest kept ALT sets every allele of this genotype to
-                                ' missing.
+                                ' the highest kept ALT, or of a dropped ALT, sets every allele of
+                                ' this genotype to missing.
                                 For Jc = 0 To UBound(GT_St1)
-                                    If CDbl(GT_St1(Jc)) > UBound(New_AdId) Then
+                                    If CDbl(GT_St1(Jc)) > UBound(New_AdId) OrElse (CDbl(GT_St1(Jc)) > 0 AndAlso New_AdId(CInt(GT_St1(Jc))) = 0) Then
                                         For K = 0 To UBound(GT_St1)
                                             New_GT(K) = "."
                                         Next K
@@ -1034,7 +1034,7 @@ Friend Class VCF_Merge
                                 Next K
                             Else
                                 For Jc = 0 To UBound(GT_St2)
-                                    If CDbl(GT_St2(Jc)) > UBound(New_AdId2) Then
+                                    If CDbl(GT_St2(Jc)) > UBound(New_AdId2) OrElse (CDbl(GT_St2(Jc)) > 0 AndAlso New_AdId2(CInt(GT_St2(Jc))) = 0) Then
                                         For K = 0 To UBound(GT_St2)
                                             New_GT(K) = "."
                                         Next K

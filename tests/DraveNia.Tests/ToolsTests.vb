@@ -123,6 +123,10 @@ Public Class ToolsTests
                 Dim snp = Path.Combine(u.Dir, fl.FichVCFname.Text)
                 u.Click(fl.Lancer)
                 Assert.Single(File.ReadAllLines(snp), Function(l) l.StartsWith("##fileformat"))
+                ' An export after that run writes the #CHROM header only.
+                u.Click(fl.FichTSV, Path.Combine(tsvDir, "acc2.tsv"))
+                u.Click(fl.Extract_ACC)
+                Assert.Equal(acc, File.ReadAllLines(Path.Combine(tsvDir, "ACC-acc2.tsv")))
                 ' The accessions dialog opens again after VCF Stats has read a VCF of 4 accessions.
                 u.Open(u.Main.VCFStats, StatsTests.StatsVcf(u))
                 fl.Select_Ind.PerformClick()
@@ -140,7 +144,7 @@ Public Class ToolsTests
                 Dim v1 = u.Write("a.vcf", "##fileformat=VCFv4.2", hdr & vbTab & "S1" & vbTab & "S2",
                     Tabs("chr01", "100", ".", "A", "G", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "0/0:8,0"),
                     Tabs("chr01", "200", ".", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "1/1:0,8"),
-                    Tabs("chr01", "300", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4"),
+                    Tabs("chr01", "300", ".", "G", "C,A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:6,0,0", "0/2:4,0,4"),
                     Tabs("chr02", "100", ".", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4"))
                 Dim v2 = u.Write("b.vcf", "##fileformat=VCFv4.2", hdr & vbTab & "S3",
                     Tabs("chr01", "100", ".", "A", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,7"),
@@ -155,11 +159,12 @@ Public Class ToolsTests
                 u.Click(f.Run_Procs)
                 Dim lines = File.ReadAllLines(Path.Combine(u.Dir, "m.vcf"))
                 Assert.Equal(Tabs(hdr, "S1-#1", "S2-#1", "S3-#2"), lines(3))
-                ' File #2's T becomes the second ALT, so its 1/1 is recoded 2/2.
+                ' File #2's T becomes the second ALT, so its 1/1 is recoded 2/2. C at 300 has no reads: it is dropped, and
+                ' S1's call of it is missing.
                 Assert.Equal({Tabs("chr01", "100", "1-2", "A", "G,T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5,0", "0/0:8,0,0", "2/2:0,0,7"),
                               Tabs("chr01", "200", "1", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/1:5,5", "1/1:0,8", ".:."),
                               Tabs("chr01", "250", "2", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", ".:.", ".:.", "0/1:3,3"),
-                              Tabs("chr01", "300", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4", "1/1:0,9"),
+                              Tabs("chr01", "300", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "./.:6,0", "0/1:4,4", "1/1:0,9"),
                               Tabs("chr02", "100", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "0/0:6,0", "0/1:4,4", "1/1:0,9"),
                               Tabs("chr02", "410", "2", "C", "T", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", ".:.", ".:.", "0/1:3,3")}, lines.Skip(4))
                 Dim log = File.ReadAllLines(Path.Combine(u.Dir, "Merge-a-b.log"))
@@ -172,6 +177,7 @@ Public Class ToolsTests
                 u.Click(f.FichVCF, Path.Combine(u.Dir, "m2.vcf"))
                 u.Click(f.Run_Procs)
                 Assert.StartsWith(Tabs("chr02", "410", "1"), File.ReadAllLines(Path.Combine(u.Dir, "m2.vcf")).Last())
+                Assert.Contains(Tabs("chr01", "300", "1-2", "G", "A", "50", "PASS", "QD=20;SOR=0.5", "GT:AD", "1/1:0,9", "./.:6,0", "0/1:4,4"), File.ReadAllLines(Path.Combine(u.Dir, "m2.vcf")))
             End Sub)
     End Sub
 
