@@ -618,6 +618,8 @@ Partial Friend Class CHR_Segment
         Dim T As Long
         Dim K1 As Integer
 
+        ' Mx_DN is the largest N of all chromosomes, the right-axis maximum of each.
+        Mx_DN = 0
         ' A one-site window copies each site straight into its own window; the overlap setting has
         ' no effect on this path.
         If W_SNP.Checked = True And W_Len = 1 Then
@@ -665,8 +667,6 @@ Partial Friend Class CHR_Segment
                 Next
 
                 With Ch(I)
-
-                    If I = 1 Then Mx_DN = 0
 
                     For J = 1 To K1
 
@@ -895,8 +895,6 @@ Partial Friend Class CHR_Segment
 
             End With
 
-
-            If I = 1 Then Mx_DN = 0
 
             For J = 1 To UBound(Ch(I).W)
 

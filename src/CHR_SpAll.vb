@@ -537,6 +537,9 @@ Friend Class CHR_SpAll
         ' W_Len / W_S is 1 and NPF is 0.
         NPF = (Math.Round(W_Len / W_S + 0.49, 0) - 1)
 
+        ' Mx_DN is the largest N of all chromosomes. DrawG uses it as the right-axis maximum for
+        ' every chromosome.
+        Mx_DN = 0
         ' With one site per window, each raw site is copied to its own window and nothing is
         ' grouped. ReDim leaves one extra empty slot (NP = 0, V not allocated), which DrawG skips
         ' through its NP > 0 test.
@@ -567,7 +570,6 @@ Friend Class CHR_SpAll
                     End With
                 Next
                 With Ch(i)
-                    If i = 1 Then Mx_DN = 0
                     For j = 1 To PS
                         With .W(j)
                             For k = 1 To UNb
@@ -705,9 +707,6 @@ Friend Class CHR_SpAll
                 End If
 
                 With Ch(i)
-                    ' Mx_DN is reset on the first chromosome, so after the loop it holds the largest N
-                    ' of all chromosomes. DrawG uses it as the right-axis maximum for every chromosome.
-                    If i = 1 Then Mx_DN = 0
                     For j = 1 To UBound(Ch(i).W)
                         With .W(j)
                             For k = 1 To UNb
