@@ -9,6 +9,11 @@ Public Class ChromosomeTests
         Return o.GetType().GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
     End Function
 
+    ''' <summary>A control of the form, public or not.</summary>
+    Shared Function ControlOf(f As Form, n As String) As Object
+        Return f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
     ''' <summary>A grouped .SpAl, chr02 before chr01: X1 carries G1 on the first half, G1 and G2 after.</summary>
     Friend Shared Function GroupedSpAl(u As Ui) As String
         Dim rows As New List(Of String) From {"## x", Tabs("#CHROM", "POS", "REF", "ALT", "SP-All_G1(-1-)", "SP-All_G2(-2-)", "X1", "X2")}
@@ -35,7 +40,7 @@ Public Class ChromosomeTests
     ''' form rounds it).
     ''' </summary>
     Shared Sub OverlappingWindows(f As Form, half As String)
-        Dim c = Function(n As String) f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        Dim c = Function(n As String) ControlOf(f, n)
         c("W_SNP").Checked = True
         c("W_Size").Text = "3"
         c("W_Step").SelectedIndex = 5
@@ -53,7 +58,7 @@ Public Class ChromosomeTests
     ''' chr02, read first, has 2 sites in its window and chr01 one, and the right axis of each reaches 2.
     ''' </summary>
     Friend Shared Sub DataNumbers(u As Ui, f As Form)
-        Dim c = Function(n As String) f.GetType().GetProperty(n, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        Dim c = Function(n As String) ControlOf(f, n)
         u.Click(c("Input_File"), u.Write("dn.SpAl", "## x", Tabs("#CHROM", "POS", "REF", "ALT", "SP-All_G1(-1-)", "SP-All_G2(-2-)", "X1"),
                                          Tabs("chr02", "100000", "A", "G", "0/0", "1/1", "0-2-0"), Tabs("chr02", "200000", "A", "G", "0/0", "1/1", "0-2-0"),
                                          Tabs("chr01", "100000", "A", "G", "0/0", "1/1", "0-2-0")))
